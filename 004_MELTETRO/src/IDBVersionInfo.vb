@@ -1,0 +1,10 @@
+Imports System.IO.IsolatedStorage
+
+''' <summary>
+''' Version is a String, so this type imposes no numeric order.
+''' </summary>
+Public Interface IDBVersionInfo
+    Property Name As String
+    Property Version As String
+    Property Typ As String
+End Interface

@@ -1,0 +1,122 @@
+Option Strict On
+Option Explicit On
+
+
+Namespace My
+	
+	<Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),  _
+	 Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "15.9.0.0"),  _
+	 Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+	Partial Friend NotInheritable Class MySettings
+		Inherits Global.System.Configuration.ApplicationSettingsBase
+		
+		Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()),MySettings)
+		
+#Region "Automatische Anbindung eines My.Settings-Autospeicherungsereignisses"
+#If _MyType = "WindowsForms" Then
+	Private Shared addedHandler As Boolean
+
+	Private Shared addedHandlerLockObject As New Object
+
+	<Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
+	Private Shared Sub AutoSaveSettings(ByVal sender As Global.System.Object, ByVal e As Global.System.EventArgs)
+		If My.Application.SaveMySettingsOnExit Then
+			My.Settings.Save()
+		End If
+	End Sub
+#End If
+#End Region
+		
+		Public Shared ReadOnly Property [Default]() As MySettings
+			Get
+				
+#If _MyType = "WindowsForms" Then
+			   If Not addedHandler Then
+					SyncLock addedHandlerLockObject
+						If Not addedHandler Then
+							AddHandler My.Application.Shutdown, AddressOf AutoSaveSettings
+							addedHandler = True
+						End If
+					End SyncLock
+				End If
+#End If
+				Return defaultInstance
+			End Get
+		End Property
+		
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=|DataDirectory|\SGUMA.dat;Persist Sec"& _ 
+			"urity Info=True")>  _
+		Public ReadOnly Property connStrSCCMA() As String
+			Get
+				Return CType(Me("connStrSCCMA"),String)
+			End Get
+		End Property
+		
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=|DataDirectory|\SGUFK.dat;Persist Sec"& _ 
+			"urity Info=True")>  _
+		Public ReadOnly Property connStrSCCFK() As String
+			Get
+				Return CType(Me("connStrSCCFK"),String)
+			End Get
+		End Property
+		
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=|DataDirectory|\SGUUSR.dat;Persist Sec"& _ 
+			"urity Info=True")>  _
+		Public ReadOnly Property connStrSCCUSR() As String
+			Get
+				Return CType(Me("connStrSCCUSR"),String)
+			End Get
+		End Property
+		
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("http://scc.publisher.example/index.php")>  _
+		Public ReadOnly Property strURLErgebnisUebermittlung() As String
+			Get
+				Return CType(Me("strURLErgebnisUebermittlung"),String)
+			End Get
+		End Property
+		
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("\TorreVo_GmbH\MELTETRO")>  _
+		Public ReadOnly Property DataDirectory() As String
+			Get
+				Return CType(Me("DataDirectory"),String)
+			End Get
+		End Property
+		
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("\TorreVo_GmbH\MELTETRO\Berichte")>  _
+		Public ReadOnly Property DataDirectoryReports() As String
+			Get
+				Return CType(Me("DataDirectoryReports"),String)
+			End Get
+		End Property
+	End Class
+End Namespace
+
+Namespace My
+	
+	<Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+	 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+	 Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+	Friend Module MySettingsProperty
+		
+		<Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
+		Friend ReadOnly Property Settings() As Global.MELTETRO.My.MySettings
+			Get
+				Return Global.MELTETRO.My.MySettings.Default
+			End Get
+		End Property
+	End Module
+End Namespace
