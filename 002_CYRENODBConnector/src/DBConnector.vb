@@ -1,5 +1,5 @@
 Imports CYRENO.DB.Connector.Interfaces
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.IO
 Imports System.Windows.Forms
 
@@ -28,7 +28,7 @@ Public Class DBConnector
     Private m_OLEDBProvider As String
     Private m_OpenFileDialog As OpenFileDialog
     Private m_Password As String
-    Private m_Provider As ProviderEnum = ProviderEnum.NONE
+    Private m_Provider As ProviderEnum = ProviderEnum.Unknown
     Private m_ReadOnly As Boolean = False
     Private m_Servername As String
     Private m_TitleLoginDialog As String
@@ -46,7 +46,7 @@ Public Class DBConnector
 
     Private Sub BuildConnectionString()
         Select Case m_Provider
-            Case ProviderEnum.ACCESS
+            Case ProviderEnum.Jet
                 BuildConnectionStringAccess()
             Case ProviderEnum.SQLSERVER
                 BuildConnectionStringSQLServer()
@@ -161,14 +161,14 @@ Public Class DBConnector
             End If
             ' A nonzero result counts as True and ends the loop at the first differing part.
             If CmpVerString Then flg = 0
-
+            idx = idx + 1
         Loop
     End Function
 
     Public Function Connect() As OleDbConnection Implements Interfaces.IConnector.Connect
 
         Select Case m_Provider
-            Case ProviderEnum.ACCESS
+            Case ProviderEnum.Jet
                 ConnectAccess()
                 Connect = m_Connection
 
@@ -176,7 +176,7 @@ Public Class DBConnector
                 ConnectSQLServer()
                 Connect = m_Connection
 
-            ' NONE and ODBCMSSQL have no connect path and return Nothing.
+            ' Unknown and ODBC have no connect path and return Nothing.
             Case Else
                 Connect = Nothing
 
@@ -214,12 +214,12 @@ Public Class DBConnector
     ''' <summary>
     ''' triggers the process to get all installed OLE-DB-providers
     ''' </summary>
-    Public Sub FindOLEDBProviders()
+    Public Sub FindOLEDBProviders() Implements IConnector.FindOLEDBProviders
         GetOLEDBProviders()
     End Sub
 
     Public Function GetConnectionString() As String Implements IConnector.GetConnectionString
-        ' For NONE or ODBCMSSQL the previous string, possibly Nothing, is returned. For ACCESS the
+        ' For Unknown or ODBC the previous string, possibly Nothing, is returned. For Jet the
         ' file header is read, so a missing file throws.
         BuildConnectionString()
         GetConnectionString = m_ConnectionString
@@ -277,12 +277,12 @@ Public Class DBConnector
     ''' </summary>
     Public Function ShowLoginDialog() As DialogResult Implements Connector.Interfaces.IConnector.ShowLoginDialog
         Select Case m_Provider
-            Case ProviderEnum.ACCESS
+            Case ProviderEnum.Jet
                 Return ShowLoginDlgJet()
             Case ProviderEnum.SQLSERVER
                 Return ShowLoginDlgSQLServer()
             ' The ODBC dialog only returns its result. It writes back no property.
-            Case ProviderEnum.ODBCMSSQL
+            Case ProviderEnum.ODBC
                 Return ShowLoginDlgODBC()
             Case Else
                 Return DialogResult.None
@@ -349,11 +349,11 @@ Public Class DBConnector
     ''' <returns>
     ''' returns the DialogResult
     ''' </returns>
-    Public Function ShowOpenFileDialog() As DialogResult
+    Public Function ShowOpenFileDialog() As DialogResult Implements IConnector.ShowOpenFileDialog
         Dim res As DialogResult = DialogResult.None
 
-        ' For providers other than ACCESS no dialog is shown and None is returned.
-        If m_Provider = ProviderEnum.ACCESS Then
+        ' For providers other than Jet no dialog is shown and None is returned.
+        If m_Provider = ProviderEnum.Jet Then
             ' The dialog is created once and reused, so later calls keep its state, such as the
             ' last folder.
             If m_OpenFileDialog Is Nothing Then m_OpenFileDialog = New OpenFileDialog
@@ -401,7 +401,7 @@ Public Class DBConnector
         End Set
     End Property
 
-    Public ReadOnly Property Connection() As System.Data.OleDb.OleDbConnection Implements Interfaces.IConnector.Connection
+    Public ReadOnly Property Connection() As OleDb.OleDbConnection Implements Interfaces.IConnector.Connection
         Get
             Return m_Connection
         End Get
@@ -489,7 +489,7 @@ Public Class DBConnector
             ' Defaults apply only while no title or filter has been set explicitly. An explicit
             ' value survives later Provider changes, whether it was set before or after them.
             Select Case m_Provider
-                Case ProviderEnum.ACCESS
+                Case ProviderEnum.Jet
                     If Not m_flgTitleLoginDialogSet Then
                         ' the title for the login-dialog hasn't been set yet
                         m_TitleLoginDialog = "Access-Datenbank öffnen"
@@ -501,8 +501,8 @@ Public Class DBConnector
                     If Not m_flgTitleLoginDialogSet Then
                         m_TitleLoginDialog = "Verbindung zu SQL Server"
                     End If
-                ' ODBCMSSQL gets no default file filter.
-                Case ProviderEnum.ODBCMSSQL
+                ' ODBC gets no default file filter.
+                Case ProviderEnum.ODBC
                     If Not m_flgTitleLoginDialogSet Then
                         m_TitleLoginDialog = "Verbindung zu ODBC-Datenquelle"
                     End If

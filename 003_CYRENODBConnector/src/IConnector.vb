@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.Windows.Forms
 
 Public Enum ProviderEnum
@@ -18,6 +18,7 @@ Public Enum AuthenticationEnum
     Other = 3
 End Enum
 
+Namespace Interfaces
 Public Interface IConnector
     Function Connect() As OleDbConnection
     Function ShowLoginDialog() As DialogResult
@@ -48,3 +49,4 @@ Public Interface IConnector
     Property UserName() As String
 
 End Interface
+End Namespace
