@@ -20,7 +20,7 @@ Public Class Attendant
     Private m_flgProgrammtypCompile As Programmtyp = Programmtyp.Dokument017
     Private m_gScale As Short
     Private m_DBConnector As CYRENO.DB.Connector.DBConnector
-    Private m_Store As CYRENO.DB.Connector.ObjectStore
+    Private m_Store As ObjectStore
     Private m_flgProgrammtyp As Programmtyp
     Private m_ExpectedDBVersion As String
     Private Const cRegSchluesselSCCFK As String = "SOFTWARE\Musterhaus\SCCFK\"
@@ -127,11 +127,11 @@ Public Class Attendant
             m_DBConnector = value
         End Set
     End Property
-    Public Property Store As CYRENO.DB.Connector.ObjectStore
+    Public Property Store As ObjectStore
         Get
             Return m_Store
         End Get
-        Set(value As CYRENO.DB.Connector.ObjectStore)
+        Set(value As ObjectStore)
             m_Store = value
         End Set
     End Property
@@ -168,10 +168,12 @@ Public Class Attendant
         ' Seeds the Visual Basic Rnd generator for the whole process.
         Randomize(My.Computer.Clock.TickCount)
         m_flgProgrammtyp = m_flgProgrammtypCompile
+        ' The connection strings in My.Settings name |DataDirectory|, the folder of the DBName paths.
+        AppDomain.CurrentDomain.SetData("DataDirectory", Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectory)
         ' The connector and store must exist and be linked before Init, because DBFile and Connect
         ' use them.
         m_DBConnector = New CYRENO.DB.Connector.DBConnector
-        m_Store = New CYRENO.DB.Connector.ObjectStore
+        m_Store = New ObjectStore
         m_Store.DBConnector = m_DBConnector
         Init()
     End Sub
@@ -223,12 +225,12 @@ Public Class Attendant
             m_flgDBFileNotFound = False
         End If
 
-        m_DBConnector.Provider = ProviderEnum.Provider_MDBv5
+        m_DBConnector.Provider = ProviderEnum.Jet
         m_DBConnector.Filename = m_PfadDB
         m_DBConnector.Password = m_DBPasswort
         m_DBConnector.Connect()
         ' Testen ob Connect erfolgreich
-        Dim DBVersion As IDBVersionInfo
+        Dim DBVersion As DBVersionInfo
         DBVersion = New DBVersionInfo
         ' Loading the version record is the test that the connection works. Nothing here catches a
         ' failure, so it reaches the caller.

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 
 ''' <summary>
 ''' An exam booklet stored as one row of SCCAufgabenhefte and keyed by HeftNr. The constructor sets

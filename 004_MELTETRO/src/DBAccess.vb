@@ -23,13 +23,14 @@ Public Class Randomizer(Of T)
 End Class
 
 Public Class SCCDataEntity
+    Implements ISCCDataEntity
 
     Private m_Store As ObjectStore
     Private m_Parent As SCCDataEntity
     Private m_IsLoaded As Boolean
     Private m_IntID As Integer
 
-    Public Property IntID() As Integer
+    Public Property IntID() As Integer Implements ISCCDataEntity.IntID
         Get
             Return m_IntID
         End Get
@@ -53,7 +54,7 @@ Public Class SCCDataEntity
         Return m_Store.Delete(Me)
     End Function
 
-    Public Property IsLoaded() As Boolean
+    Public Property IsLoaded() As Boolean Implements ISCCDataEntity.IsLoaded
         Get
             Return m_IsLoaded
         End Get
@@ -73,7 +74,7 @@ Public Class SCCDataEntity
         End Set
     End Property
 
-    Public Property Store() As ObjectStore
+    Public Property Store() As ObjectStore Implements ISCCDataEntity.Store
         Get
             Return m_Store
         End Get

@@ -4,6 +4,7 @@ Imports System.IO.IsolatedStorage
 ''' Printable exam booklet; the questions appear both as lists and in String form.
 ''' </summary>
 Public Interface IAufgabenheft
+    Inherits ISCCDataEntity
     Property HeftNr As Integer
     Property HeftGUID As String
     Property HeftTyp As String
@@ -39,6 +40,7 @@ End Interface
 ''' Object-typed IList members.
 ''' </summary>
 Public Interface IListAntworten
+    Inherits ISCCDataEntity
     Inherits ComponentModel.IBindingList
 
     Sub Add(Element As IAntwort)

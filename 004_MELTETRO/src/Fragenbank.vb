@@ -4,6 +4,7 @@ Imports System.IO.IsolatedStorage
 ''' Learning objective: holds its questions and a back-reference to its parent topic.
 ''' </summary>
 Public Interface ILernziel
+    Inherits ISCCDataEntity
     Property Kuerzel As String
     Property Beschreibung As String
     Property Fragen As IListFragen
@@ -14,6 +15,7 @@ End Interface
 ''' Topic: sits between subject area and learning objective, with references both ways.
 ''' </summary>
 Public Interface IThema
+    Inherits ISCCDataEntity
     Property Kuerzel As String
     Property Beschreibung As String
     Property Lernziele As IListLernziele
@@ -24,6 +26,7 @@ End Interface
 ''' Subject area: top level of the bank; Themen → Lernziele → Fragen hang below it.
 ''' </summary>
 Public Interface ISachgebiet
+    Inherits ISCCDataEntity
     Property Kuerzel As String
     Property Beschreibung As String
     Property AnzahlPruefFragen As Integer
@@ -35,6 +38,7 @@ End Interface
 ''' must be kept in agreement separately.
 ''' </summary>
 Public Interface IFrage
+    Inherits ISCCDataEntity
     Property Kuerzel As String
     Property Text As String
     Property Typ As String
@@ -45,6 +49,7 @@ Public Interface IFrage
 End Interface
 
 Public Interface IAntwort
+    Inherits ISCCDataEntity
     Property Kuerzel As String
     Property Text As String
     Property Frage As IFrage
@@ -54,12 +59,14 @@ End Interface
 ''' Unlike the other lists, questions have no keyed Add, Remove or Contains.
 ''' </summary>
 Public Interface IListFragen
+    Inherits ISCCDataEntity
     Sub Add(Element As IFrage)
     Sub Remove(Element As IFrage)
     Sub Clear()
     Function Contains(Element As IFrage) As Boolean
 
     ReadOnly Property Count As Integer
+    Default ReadOnly Property Item(Index As Integer) As IFrage
     Function GetEnumerator() As System.Collections.IEnumerator
 
     Function GetSerialised() As String
@@ -68,6 +75,7 @@ Public Interface IListFragen
     Function jr_GetFrageByFrageNr(FrageNr As Integer) As IFrage
 End Interface
 Public Interface IListThemen
+    Inherits ISCCDataEntity
     Sub Add(Element As IThema)
     Sub Add(Element As IThema, Key As Integer)
     Sub Remove(Element As IThema)
@@ -82,6 +90,7 @@ Public Interface IListThemen
     Function jr_GetThemaByThemaNr(ThemaNr As Integer) As IThema
 End Interface
 Public Interface IListLernziele
+    Inherits ISCCDataEntity
     Sub Add(Element As ILernziel)
     Sub Add(Element As ILernziel, Key As Integer)
     Sub Remove(Element As ILernziel)
@@ -96,6 +105,7 @@ Public Interface IListLernziele
     Function jr_GetLernzielByLernzielNr(LernzielNr As Integer) As ILernziel
 End Interface
 Public Interface IListSachgebiete
+    Inherits ISCCDataEntity
     Sub Add(Element As ISachgebiet)
     Sub Add(Element As ISachgebiet, Key As Integer)
     Sub Remove(Element As ISachgebiet)
@@ -108,7 +118,7 @@ Public Interface IListSachgebiete
     ''' <summary>
     ''' Besides the answer list, this is the only list with access by position.
     ''' </summary>
-    ReadOnly Property ItemAt(Index As Integer) As ISachgebiet
+    Default ReadOnly Property ItemAt(Index As Integer) As ISachgebiet
     Function GetEnumerator() As System.Collections.IEnumerator
 
     Function jr_GetSachgebietBySachgebietNr(SachgebietNr As Integer) As ISachgebiet

@@ -61,7 +61,7 @@ Public Class ListFragen
     ''' Returns an item
     '''
     ''' <param name="Index">The index</param>
-    ReadOnly Property Item(ByVal Index As Integer) As IFrage
+    Default ReadOnly Property Item(ByVal Index As Integer) As IFrage Implements IListFragen.Item
         Get
             Return m_dict(Index)
         End Get

@@ -1,6 +1,6 @@
 Imports CYRENO.DB.Connector.Interfaces
 Imports CYRENO.DB.Connector.Classes
-Imports System.Data.OleDb
+Imports OleDb
 Imports MELTETRO.JvTableEntities
 
 ''' <summary>

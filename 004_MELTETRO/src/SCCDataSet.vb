@@ -7,14 +7,14 @@ Partial Class SCCDataSet
 
     End Class
 
-    Private cn As Data.OleDb.OleDbConnection
+    Private cn As OleDb.OleDbConnection
 
     Sub New(ByVal cnStr As String)
 
         ' Builds the tables and relations first; the Fill calls below need them to exist.
         MyClass.New()
 
-        Me.cn = New Data.OleDb.OleDbConnection(cnStr)
+        Me.cn = New OleDb.OleDbConnection(cnStr)
 
         ' Every adapter shares this one connection; Fill opens and closes it itself when it is
         ' closed.

@@ -159,7 +159,7 @@ Public Class frmUebermittlungErgebnisse
     Public Function LiesAufgabenheftAusDB() As Integer
 
         Dim conString As String = My.Settings.connStrSCCUSR & ";Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER"
-        Dim conn As New System.Data.OleDb.OleDbConnection(conString)
+        Dim conn As New OleDb.OleDbConnection(conString)
 
         Dim cmd As New OleDb.OleDbCommand("SELECT HeftGUID, HeftTyp, Datum, Ort, Pruefer, Fragen FROM SCCAufgabenhefte " & _
             "WHERE HeftNr = ?", conn)
