@@ -451,13 +451,15 @@ Public Class ObjectStore
     Private Function LiesAufgabenheft(objElement As IAufgabenheft, IntId As Integer) As Boolean
         m_t1 = My.Computer.Clock.TickCount()
 
-        If Me.m_DBConnector.Connection.State <> ConnectionState.Open Then m_DBConnector.Connect()
+        ' The booklets are kept in their own file, the one Aufgabenheft writes them to.
+        Dim cnUSR As New OleDbConnection(My.Settings.connStrSCCUSR & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD")
+        cnUSR.Open()
         ' IntId is an Integer, so only a number can be concatenated into the SQL.
         Dim strSQL = "SELECT * FROM SCCAufgabenhefte WHERE HeftNr = " & IntId
-        Dim rdr As OleDbDataReader = New OleDbCommand() With {.CommandText = strSQL, .Connection = m_DBConnector.Connection}.ExecuteReader()
+        Dim rdr As OleDbDataReader = New OleDbCommand() With {.CommandText = strSQL, .Connection = cnUSR}.ExecuteReader()
 
         ' An unknown HeftNr returns False here and skips the time accounting below.
-        If Not rdr.HasRows Then Return False
+        If Not rdr.HasRows Then cnUSR.Close() : Return False
 
         ' If more than one row matches, the values of the last row win.
         While rdr.Read
@@ -481,6 +483,7 @@ Public Class ObjectStore
             objElement.IsLoaded = True
             objElement.Store = Me
         End While
+        cnUSR.Close()
         m_t2 = My.Computer.Clock.TickCount()
         m_Zeit += m_t2 - m_t1
         Return True
@@ -494,8 +497,7 @@ Public Class ObjectStore
     Public Sub LiesFragenZuAufgabenheft(m_Aufgabenheft As Aufgabenheft, ByRef bHatGesperrteFragen As Boolean)
         Dim lstFragen() = m_Aufgabenheft.ListeDerFragen.Split(";"c)
         For Each strFrage As String In lstFragen
-            Dim objFrage As New Frage
-            LoadData(objFrage, strFrage)
+            Dim objFrage As IFrage = LiesFrageMitKuerzel(strFrage)
             ' This only ever sets the flag to True, so the caller must pass it in as False.
             If objFrage.Gesperrt Then bHatGesperrteFragen = True
             m_Aufgabenheft.Fragen.Add(objFrage)

@@ -22,6 +22,17 @@ Partial Class frmAuswahl
         Me.tsMain = New System.Windows.Forms.ToolStrip()
         Me.btnZufall = New System.Windows.Forms.ToolStripButton()
         Me.btnAuswahlAufheben = New System.Windows.Forms.ToolStripButton()
+        Me.btnAufgabenheftErstellen = New System.Windows.Forms.ToolStripButton()
+        Me.btnVorschau = New System.Windows.Forms.ToolStripButton()
+        Me.btnAufgabenheftLaden = New System.Windows.Forms.ToolStripButton()
+        Me.lblOrt = New System.Windows.Forms.ToolStripLabel()
+        Me.txtOrt = New System.Windows.Forms.ToolStripTextBox()
+        Me.lblDatum = New System.Windows.Forms.ToolStripLabel()
+        Me.txtDatum = New System.Windows.Forms.ToolStripTextBox()
+        Me.lblPruefer = New System.Windows.Forms.ToolStripLabel()
+        Me.txtPruefer = New System.Windows.Forms.ToolStripTextBox()
+        Me.lblHeftNr = New System.Windows.Forms.ToolStripLabel()
+        Me.txtHeftNr = New System.Windows.Forms.ToolStripTextBox()
         Me.btnInfo = New System.Windows.Forms.ToolStripButton()
         Me.btnBeenden = New System.Windows.Forms.ToolStripButton()
         Me.edtAufgabenheft = New MELTETRO.EditorAufgabenheft()
@@ -32,7 +43,7 @@ Partial Class frmAuswahl
         'tsMain
         '
         Me.tsMain.ImageScalingSize = New System.Drawing.Size(32, 32)
-        Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnZufall, Me.btnAuswahlAufheben, Me.btnInfo, Me.btnBeenden})
+        Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnZufall, Me.btnAuswahlAufheben, Me.lblOrt, Me.txtOrt, Me.lblDatum, Me.txtDatum, Me.lblPruefer, Me.txtPruefer, Me.btnAufgabenheftErstellen, Me.btnVorschau, Me.lblHeftNr, Me.txtHeftNr, Me.btnAufgabenheftLaden, Me.btnInfo, Me.btnBeenden})
         Me.tsMain.Name = "tsMain"
         '
         'btnZufall
@@ -48,6 +59,67 @@ Partial Class frmAuswahl
         Me.btnAuswahlAufheben.Name = "btnAuswahlAufheben"
         Me.btnAuswahlAufheben.Text = "Auswahl aufheben"
         Me.btnAuswahlAufheben.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'btnAufgabenheftErstellen
+        '
+        Me.btnAufgabenheftErstellen.Image = Global.MELTETRO.My.Resources.Resources.generieren
+        Me.btnAufgabenheftErstellen.Name = "btnAufgabenheftErstellen"
+        Me.btnAufgabenheftErstellen.Text = "Aufgabenheft erstellen"
+        Me.btnAufgabenheftErstellen.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'btnVorschau
+        '
+        Me.btnVorschau.Image = Global.MELTETRO.My.Resources.Resources.PrintHS
+        Me.btnVorschau.Name = "btnVorschau"
+        Me.btnVorschau.Text = "Druckvorschau"
+        Me.btnVorschau.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'btnAufgabenheftLaden
+        '
+        Me.btnAufgabenheftLaden.Image = Global.MELTETRO.My.Resources.Resources.aufgabenheft_laden
+        Me.btnAufgabenheftLaden.Name = "btnAufgabenheftLaden"
+        Me.btnAufgabenheftLaden.Text = "Aufgabenheft laden"
+        Me.btnAufgabenheftLaden.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'lblOrt
+        '
+        Me.lblOrt.Name = "lblOrt"
+        Me.lblOrt.Text = "Ort"
+        '
+        'txtOrt
+        '
+        Me.txtOrt.Name = "txtOrt"
+        Me.txtOrt.Size = New System.Drawing.Size(90, 23)
+        '
+        'lblDatum
+        '
+        Me.lblDatum.Name = "lblDatum"
+        Me.lblDatum.Text = "Datum"
+        '
+        'txtDatum
+        '
+        Me.txtDatum.Name = "txtDatum"
+        Me.txtDatum.Size = New System.Drawing.Size(70, 23)
+        '
+        'lblPruefer
+        '
+        Me.lblPruefer.Name = "lblPruefer"
+        Me.lblPruefer.Text = "Prüfer"
+        '
+        'txtPruefer
+        '
+        Me.txtPruefer.Name = "txtPruefer"
+        Me.txtPruefer.Size = New System.Drawing.Size(90, 23)
+        '
+        'lblHeftNr
+        '
+        Me.lblHeftNr.Name = "lblHeftNr"
+        Me.lblHeftNr.Text = "Heft-Nr."
+        '
+        'txtHeftNr
+        '
+        Me.txtHeftNr.Name = "txtHeftNr"
+        Me.txtHeftNr.Size = New System.Drawing.Size(40, 23)
         '
         'btnInfo
         '
@@ -79,7 +151,7 @@ Partial Class frmAuswahl
         '
         'frmAuswahl
         '
-        Me.ClientSize = New System.Drawing.Size(1100, 720)
+        Me.ClientSize = New System.Drawing.Size(1180, 720)
         Me.Controls.Add(Me.edtAufgabenheft)
         Me.Controls.Add(Me.txtAnzeige)
         Me.Controls.Add(Me.tsMain)
@@ -94,6 +166,17 @@ Partial Class frmAuswahl
     Friend WithEvents tsMain As System.Windows.Forms.ToolStrip
     Friend WithEvents btnZufall As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnAuswahlAufheben As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnAufgabenheftErstellen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnVorschau As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnAufgabenheftLaden As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblOrt As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents txtOrt As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents lblDatum As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents txtDatum As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents lblPruefer As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents txtPruefer As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents lblHeftNr As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents txtHeftNr As System.Windows.Forms.ToolStripTextBox
     Friend WithEvents btnInfo As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnBeenden As System.Windows.Forms.ToolStripButton
     Friend WithEvents edtAufgabenheft As MELTETRO.EditorAufgabenheft

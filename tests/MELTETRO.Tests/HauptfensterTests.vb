@@ -39,7 +39,7 @@ Public Class HauptfensterTests
         Assert.Equal({"Lernziel A01: Lernziel 1 im Sachgebiet Rechtsgrundlagen",
                       "Frage A01-M1: Welche Aussage zu Lernziel 1 im Sachgebiet Rechtsgrundlagen trifft zu (M)?",
                       "   a) Antwort a zu Frage A01-M1",
-                      "   b) Antwort b zu Frage A01-M1 (zutreffend)",
+                      "   b) Antwort b zu Frage A01-M1",
                       "   c) Antwort c zu Frage A01-M1"}, frm.txtAnzeige.Lines)
         frm.Close()
     End Sub

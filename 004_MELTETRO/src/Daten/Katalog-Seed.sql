@@ -23,5 +23,5 @@ INSERT INTO SCCFragen (LernzielNr, FrageKurz, FrageText, FrageTyp, Richtig, Gesp
 INSERT INTO SCCFragen (LernzielNr, FrageKurz, FrageText, FrageTyp, Richtig, Gesperrt)
     SELECT LernzielNr, 'A01-F2', 'Gesperrte Frage zu ' || LernzielText || '?', 'F', 'a', -1 FROM SCCLernziele WHERE LernzielKurz = 'A01';
 INSERT INTO SCCAntworten (FrageNr, AntwortKurz, AntwortText)
-    SELECT FrageNr, a.k, 'Antwort ' || a.k || ' zu Frage ' || FrageKurz || CASE WHEN Richtig = a.k THEN ' (zutreffend)' ELSE '' END
+    SELECT FrageNr, a.k, 'Antwort ' || a.k || ' zu Frage ' || FrageKurz
     FROM SCCFragen, (SELECT 'a' AS k UNION ALL SELECT 'b' UNION ALL SELECT 'c') AS a ORDER BY FrageNr, a.k;
