@@ -33,6 +33,11 @@ Partial Class frmAuswahl
         Me.txtPruefer = New System.Windows.Forms.ToolStripTextBox()
         Me.lblHeftNr = New System.Windows.Forms.ToolStripLabel()
         Me.txtHeftNr = New System.Windows.Forms.ToolStripTextBox()
+        Me.btnErgebnisseUebermitteln = New System.Windows.Forms.ToolStripButton()
+        Me.btnFrageSperren = New System.Windows.Forms.ToolStripButton()
+        Me.btnFrageFreigeben = New System.Windows.Forms.ToolStripButton()
+        Me.btnLoesung = New System.Windows.Forms.ToolStripButton()
+        Me.btnFreigabe = New System.Windows.Forms.ToolStripButton()
         Me.btnInfo = New System.Windows.Forms.ToolStripButton()
         Me.btnBeenden = New System.Windows.Forms.ToolStripButton()
         Me.edtAufgabenheft = New MELTETRO.EditorAufgabenheft()
@@ -43,7 +48,7 @@ Partial Class frmAuswahl
         'tsMain
         '
         Me.tsMain.ImageScalingSize = New System.Drawing.Size(32, 32)
-        Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnZufall, Me.btnAuswahlAufheben, Me.lblOrt, Me.txtOrt, Me.lblDatum, Me.txtDatum, Me.lblPruefer, Me.txtPruefer, Me.btnAufgabenheftErstellen, Me.btnVorschau, Me.lblHeftNr, Me.txtHeftNr, Me.btnAufgabenheftLaden, Me.btnInfo, Me.btnBeenden})
+        Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnZufall, Me.btnAuswahlAufheben, Me.lblOrt, Me.txtOrt, Me.lblDatum, Me.txtDatum, Me.lblPruefer, Me.txtPruefer, Me.btnAufgabenheftErstellen, Me.btnVorschau, Me.lblHeftNr, Me.txtHeftNr, Me.btnAufgabenheftLaden, Me.btnErgebnisseUebermitteln, Me.btnFrageSperren, Me.btnFrageFreigeben, Me.btnLoesung, Me.btnFreigabe, Me.btnInfo, Me.btnBeenden})
         Me.tsMain.Name = "tsMain"
         '
         'btnZufall
@@ -121,6 +126,39 @@ Partial Class frmAuswahl
         Me.txtHeftNr.Name = "txtHeftNr"
         Me.txtHeftNr.Size = New System.Drawing.Size(40, 23)
         '
+        'btnErgebnisseUebermitteln
+        '
+        Me.btnErgebnisseUebermitteln.Image = Global.MELTETRO.My.Resources.Resources.ergebnisse_uebermitteln
+        Me.btnErgebnisseUebermitteln.Name = "btnErgebnisseUebermitteln"
+        Me.btnErgebnisseUebermitteln.Text = "Ergebnisse übermitteln"
+        Me.btnErgebnisseUebermitteln.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'btnFrageSperren
+        '
+        Me.btnFrageSperren.Name = "btnFrageSperren"
+        Me.btnFrageSperren.Text = "Frage sperren"
+        Me.btnFrageSperren.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'btnFrageFreigeben
+        '
+        Me.btnFrageFreigeben.Name = "btnFrageFreigeben"
+        Me.btnFrageFreigeben.Text = "Frage freigeben"
+        Me.btnFrageFreigeben.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'btnLoesung
+        '
+        Me.btnLoesung.Image = Global.MELTETRO.My.Resources.Resources.loesung_anzeigen_disabled
+        Me.btnLoesung.Name = "btnLoesung"
+        Me.btnLoesung.Text = "Lösung anzeigen"
+        Me.btnLoesung.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'btnFreigabe
+        '
+        Me.btnFreigabe.Image = Global.MELTETRO.My.Resources.Resources.loesungsanzeige_freigeben
+        Me.btnFreigabe.Name = "btnFreigabe"
+        Me.btnFreigabe.Text = "Lösungsanzeige freigeben"
+        Me.btnFreigabe.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
         'btnInfo
         '
         Me.btnInfo.Image = Global.MELTETRO.My.Resources.Resources.hilfe
@@ -177,6 +215,11 @@ Partial Class frmAuswahl
     Friend WithEvents txtPruefer As System.Windows.Forms.ToolStripTextBox
     Friend WithEvents lblHeftNr As System.Windows.Forms.ToolStripLabel
     Friend WithEvents txtHeftNr As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents btnErgebnisseUebermitteln As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnFrageSperren As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnFrageFreigeben As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnLoesung As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnFreigabe As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnInfo As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnBeenden As System.Windows.Forms.ToolStripButton
     Friend WithEvents edtAufgabenheft As MELTETRO.EditorAufgabenheft

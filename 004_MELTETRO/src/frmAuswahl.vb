@@ -21,6 +21,7 @@ Public Class frmAuswahl
             objSachgebiete.Load()
             edtAufgabenheft.Sachgebiete = objSachgebiete
         End With
+        LoesungsanzeigeAktualisieren()
     End Sub
 
     Private Sub edtAufgabenheft_SelectedLernzielChanged(ByVal objLernziel As ILernziel) Handles edtAufgabenheft.SelectedLernzielChanged
@@ -42,6 +43,7 @@ Public Class frmAuswahl
         For Each objAntwort As IAntwort In objFrage.AuswahlAntworten
             txtAnzeige.AppendText(vbCrLf & "   " & objAntwort.Kuerzel & ") " & objAntwort.Text)
         Next
+        If m_bLoesungAnzeigen Then txtAnzeige.AppendText(vbCrLf & "Richtige Antwort: " & objFrage.RichtigeAntwort)
     End Sub
 
     ''' <summary>
@@ -129,6 +131,75 @@ Public Class frmAuswahl
         If bHatGesperrteFragen Then
             MessageBox.Show("Das Aufgabenheft enthält gesperrte Fragen.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
+    End Sub
+
+    Private Sub btnErgebnisseUebermitteln_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnErgebnisseUebermitteln.Click
+        Using frm As New frmUebermittlungErgebnisse(My.Application.Attendant.Führungskräfte, Me.WindowState, Me.Height, Me.Width, Me.Top, Me.Left)
+            frm.ShowDialog(Me)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Locks the selected question in the database; the editor keeps offering it until the next start.
+    ''' </summary>
+    Private Sub btnFrageSperren_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFrageSperren.Click
+        Dim objFrage As Frage = TryCast(edtAufgabenheft.SelectedFrage, Frage)
+        If objFrage Is Nothing Then
+            MessageBox.Show("Bitte wählen Sie zuerst eine Frage aus.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        ElseIf My.Application.Attendant.Store.FrageSperren(objFrage) Then
+            MessageBox.Show("Die Frage " & objFrage.Kuerzel & " ist gesperrt.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+    End Sub
+
+    Private Sub btnFrageFreigeben_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFrageFreigeben.Click
+        Dim objGesperrteFragen As New ListFragen
+        My.Application.Attendant.Store.LiesGesperrteFragen(objGesperrteFragen)
+        Using frm As New frmFrageFreigeben
+            frm.GesperrteFragen = objGesperrteFragen
+            If frm.ShowDialog(Me) = DialogResult.OK AndAlso My.Application.Attendant.Store.FrageFreigeben(frm.Input) Then
+                MessageBox.Show("Die Frage " & frm.Input & " ist wieder freigegeben.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Whether the correct answer of the selected question is shown; only while the solution display
+    ''' is released.
+    ''' </summary>
+    Private m_bLoesungAnzeigen As Boolean
+
+    Private Sub LoesungsanzeigeAktualisieren()
+        Dim bFreigabe As Boolean = My.Application.Attendant.Freigabe
+        m_bLoesungAnzeigen = m_bLoesungAnzeigen And bFreigabe
+        btnLoesung.Enabled = bFreigabe
+        btnLoesung.Image = If(Not bFreigabe, My.Resources.loesung_anzeigen_disabled, If(m_bLoesungAnzeigen, My.Resources.loesung_verbergen, My.Resources.loesung_anzeigen))
+        btnLoesung.Text = If(m_bLoesungAnzeigen, "Lösung verbergen", "Lösung anzeigen")
+        btnFreigabe.Image = If(bFreigabe, My.Resources.loesungsanzeige_verbergen, My.Resources.loesungsanzeige_freigeben)
+        btnFreigabe.Text = If(bFreigabe, "Freigabe aufheben", "Lösungsanzeige freigeben")
+        edtAufgabenheft_SelectedFrageChanged(edtAufgabenheft.SelectedFrage)
+    End Sub
+
+    Private Sub btnLoesung_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnLoesung.Click
+        m_bLoesungAnzeigen = Not m_bLoesungAnzeigen
+        LoesungsanzeigeAktualisieren()
+    End Sub
+
+    ''' <summary>
+    ''' Releases the solution display with a key the user enters, checked by PasswortPruefen, or
+    ''' withdraws the release again.
+    ''' </summary>
+    Private Sub btnFreigabe_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFreigabe.Click
+        With My.Application.Attendant
+            If .Freigabe Then
+                .FreigabeSchreiben(False)
+                .Freigabe = False
+            ElseIf .PasswortPruefen(InputBox("Bitte geben Sie den Freigabeschlüssel ein.", Me.Text)) AndAlso .FreigabeSchreiben(True) Then
+                .Freigabe = True
+            Else
+                MessageBox.Show("Der Freigabeschlüssel ist ungültig.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            End If
+        End With
+        LoesungsanzeigeAktualisieren()
     End Sub
 
     Private Sub btnInfo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnInfo.Click
