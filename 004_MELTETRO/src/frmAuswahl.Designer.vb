@@ -38,6 +38,8 @@ Partial Class frmAuswahl
         Me.btnFrageFreigeben = New System.Windows.Forms.ToolStripButton()
         Me.btnLoesung = New System.Windows.Forms.ToolStripButton()
         Me.btnFreigabe = New System.Windows.Forms.ToolStripButton()
+        Me.btnDrucken = New System.Windows.Forms.ToolStripButton()
+        Me.btnGesamtkatalog = New System.Windows.Forms.ToolStripButton()
         Me.btnInfo = New System.Windows.Forms.ToolStripButton()
         Me.btnBeenden = New System.Windows.Forms.ToolStripButton()
         Me.edtAufgabenheft = New MELTETRO.EditorAufgabenheft()
@@ -48,7 +50,7 @@ Partial Class frmAuswahl
         'tsMain
         '
         Me.tsMain.ImageScalingSize = New System.Drawing.Size(32, 32)
-        Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnZufall, Me.btnAuswahlAufheben, Me.lblOrt, Me.txtOrt, Me.lblDatum, Me.txtDatum, Me.lblPruefer, Me.txtPruefer, Me.btnAufgabenheftErstellen, Me.btnVorschau, Me.lblHeftNr, Me.txtHeftNr, Me.btnAufgabenheftLaden, Me.btnErgebnisseUebermitteln, Me.btnFrageSperren, Me.btnFrageFreigeben, Me.btnLoesung, Me.btnFreigabe, Me.btnInfo, Me.btnBeenden})
+        Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnZufall, Me.btnAuswahlAufheben, Me.lblOrt, Me.txtOrt, Me.lblDatum, Me.txtDatum, Me.lblPruefer, Me.txtPruefer, Me.btnAufgabenheftErstellen, Me.btnVorschau, Me.btnDrucken, Me.lblHeftNr, Me.txtHeftNr, Me.btnAufgabenheftLaden, Me.btnGesamtkatalog, Me.btnErgebnisseUebermitteln, Me.btnFrageSperren, Me.btnFrageFreigeben, Me.btnLoesung, Me.btnFreigabe, Me.btnInfo, Me.btnBeenden})
         Me.tsMain.Name = "tsMain"
         '
         'btnZufall
@@ -159,6 +161,20 @@ Partial Class frmAuswahl
         Me.btnFreigabe.Text = "Lösungsanzeige freigeben"
         Me.btnFreigabe.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         '
+        'btnDrucken
+        '
+        Me.btnDrucken.Image = Global.MELTETRO.My.Resources.Resources.Print
+        Me.btnDrucken.Name = "btnDrucken"
+        Me.btnDrucken.Text = "Aufgabenheft drucken"
+        Me.btnDrucken.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'btnGesamtkatalog
+        '
+        Me.btnGesamtkatalog.Image = Global.MELTETRO.My.Resources.Resources.gesamtkatalog
+        Me.btnGesamtkatalog.Name = "btnGesamtkatalog"
+        Me.btnGesamtkatalog.Text = "Gesamtkatalog"
+        Me.btnGesamtkatalog.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
         'btnInfo
         '
         Me.btnInfo.Image = Global.MELTETRO.My.Resources.Resources.hilfe
@@ -189,7 +205,7 @@ Partial Class frmAuswahl
         '
         'frmAuswahl
         '
-        Me.ClientSize = New System.Drawing.Size(1180, 720)
+        Me.ClientSize = New System.Drawing.Size(1260, 720)
         Me.Controls.Add(Me.edtAufgabenheft)
         Me.Controls.Add(Me.txtAnzeige)
         Me.Controls.Add(Me.tsMain)
@@ -220,6 +236,8 @@ Partial Class frmAuswahl
     Friend WithEvents btnFrageFreigeben As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnLoesung As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnFreigabe As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDrucken As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnGesamtkatalog As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnInfo As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnBeenden As System.Windows.Forms.ToolStripButton
     Friend WithEvents edtAufgabenheft As MELTETRO.EditorAufgabenheft

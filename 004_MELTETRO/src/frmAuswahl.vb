@@ -133,6 +133,29 @@ Public Class frmAuswahl
         End If
     End Sub
 
+    ''' <summary>
+    ''' Prints the booklet through the report engine: questions, multiple-choice sheet and solution
+    ''' matrix in one preview.
+    ''' </summary>
+    Private Sub btnDrucken_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDrucken.Click
+        If m_Aufgabenheft Is Nothing Then
+            MessageBox.Show("Bitte erstellen oder laden Sie zuerst ein Aufgabenheft.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return
+        End If
+        Using frm As New frmDruckenAufgabenheftLL3(Me.WindowState, Me.Height, Me.Width, Me.Top, Me.Left)
+            frm.Aufgabenheft = m_Aufgabenheft
+            If Not frm.Cancelled Then frm.ShowDialog(Me)
+        End Using
+    End Sub
+
+    Private Sub btnGesamtkatalog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGesamtkatalog.Click
+        Me.Cursor = Cursors.WaitCursor
+        Using frm As New frmDruckenGesamtkatalog(My.Application.Attendant.Führungskräfte, Me.WindowState, Me.Height, Me.Width, Me.Top, Me.Left)
+            Me.Cursor = Cursors.Default
+            If Not frm.Cancelled Then frm.ShowDialog(Me)
+        End Using
+    End Sub
+
     Private Sub btnErgebnisseUebermitteln_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnErgebnisseUebermitteln.Click
         Using frm As New frmUebermittlungErgebnisse(My.Application.Attendant.Führungskräfte, Me.WindowState, Me.Height, Me.Width, Me.Top, Me.Left)
             frm.ShowDialog(Me)

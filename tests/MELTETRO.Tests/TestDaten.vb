@@ -19,6 +19,10 @@ Public Module TestDaten
         SqlAusfuehren(Path.Combine(strOrdner, "SGUFK.dat"), strKatalog)
         SqlAusfuehren(Path.Combine(strOrdner, "SGUMA.dat"), strKatalog)
         SqlAusfuehren(Path.Combine(strOrdner, "SGUUSR.dat"), File.ReadAllText(Path.Combine(strDaten, "Aufgabenhefte-Schema.sql")))
+        Directory.CreateDirectory(Path.Combine(strOrdner, "Berichte"))
+        For Each strLayout As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Berichte"))
+            File.Copy(strLayout, Path.Combine(strOrdner, "Berichte", Path.GetFileName(strLayout)))
+        Next
         Return strOrdner
     End Function
 
