@@ -23,7 +23,7 @@ namespace evrilix.ListLabel.Export
 		public void Serialize(OpenXmlElement element)
 		{
 			Paragraph p;
-			ParagraphProperties pp;
+			DocumentFormat.OpenXml.Wordprocessing.ParagraphProperties pp;
 			Justification justification;
 			SpacingBetweenLines lineSpacing;
 			foreach (PropertiesParagraph item in Paragraphs)
@@ -31,7 +31,7 @@ namespace evrilix.ListLabel.Export
 				//see: http://msdn.microsoft.com/en-us/library/documentformat.openxml.wordprocessing.paragraph.aspx
 
 				p = new Paragraph();
-				pp = new ParagraphProperties();
+				pp = new DocumentFormat.OpenXml.Wordprocessing.ParagraphProperties();
 
 				justification = new Justification();
 
