@@ -25,14 +25,14 @@ Partial Class frmAuswahl
         Me.btnAufgabenheftErstellen = New System.Windows.Forms.ToolStripButton()
         Me.btnVorschau = New System.Windows.Forms.ToolStripButton()
         Me.btnAufgabenheftLaden = New System.Windows.Forms.ToolStripButton()
-        Me.lblOrt = New System.Windows.Forms.ToolStripLabel()
-        Me.txtOrt = New System.Windows.Forms.ToolStripTextBox()
-        Me.lblDatum = New System.Windows.Forms.ToolStripLabel()
-        Me.txtDatum = New System.Windows.Forms.ToolStripTextBox()
-        Me.lblPruefer = New System.Windows.Forms.ToolStripLabel()
-        Me.txtPruefer = New System.Windows.Forms.ToolStripTextBox()
-        Me.lblHeftNr = New System.Windows.Forms.ToolStripLabel()
-        Me.txtHeftNr = New System.Windows.Forms.ToolStripTextBox()
+        Me.lblOrt = New System.Windows.Forms.Label()
+        Me.txtOrt = New System.Windows.Forms.TextBox()
+        Me.lblDatum = New System.Windows.Forms.Label()
+        Me.txtDatum = New System.Windows.Forms.TextBox()
+        Me.lblPruefer = New System.Windows.Forms.Label()
+        Me.txtPruefer = New System.Windows.Forms.TextBox()
+        Me.lblHeftNr = New System.Windows.Forms.Label()
+        Me.txtHeftNr = New System.Windows.Forms.TextBox()
         Me.btnErgebnisseUebermitteln = New System.Windows.Forms.ToolStripButton()
         Me.btnFrageSperren = New System.Windows.Forms.ToolStripButton()
         Me.btnFrageFreigeben = New System.Windows.Forms.ToolStripButton()
@@ -44,14 +44,16 @@ Partial Class frmAuswahl
         Me.btnBeenden = New System.Windows.Forms.ToolStripButton()
         Me.edtAufgabenheft = New MELTETRO.EditorAufgabenheft()
         Me.txtAnzeige = New System.Windows.Forms.TextBox()
+        Me.pnlAufgabenheft = New System.Windows.Forms.FlowLayoutPanel()
         Me.tsMain.SuspendLayout()
         Me.SuspendLayout()
         '
         'tsMain
         '
         Me.tsMain.ImageScalingSize = New System.Drawing.Size(32, 32)
-        Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnZufall, Me.btnAuswahlAufheben, Me.lblOrt, Me.txtOrt, Me.lblDatum, Me.txtDatum, Me.lblPruefer, Me.txtPruefer, Me.btnAufgabenheftErstellen, Me.btnVorschau, Me.btnDrucken, Me.lblHeftNr, Me.txtHeftNr, Me.btnAufgabenheftLaden, Me.btnGesamtkatalog, Me.btnErgebnisseUebermitteln, Me.btnFrageSperren, Me.btnFrageFreigeben, Me.btnLoesung, Me.btnFreigabe, Me.btnInfo, Me.btnBeenden})
+        Me.tsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnZufall, Me.btnAuswahlAufheben, Me.btnAufgabenheftErstellen, Me.btnVorschau, Me.btnDrucken, Me.btnAufgabenheftLaden, Me.btnGesamtkatalog, Me.btnErgebnisseUebermitteln, Me.btnFrageSperren, Me.btnFrageFreigeben, Me.btnLoesung, Me.btnFreigabe, Me.btnInfo, Me.btnBeenden})
         Me.tsMain.Name = "tsMain"
+        Me.tsMain.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         '
         'btnZufall
         '
@@ -91,42 +93,50 @@ Partial Class frmAuswahl
         'lblOrt
         '
         Me.lblOrt.Name = "lblOrt"
+        Me.lblOrt.AutoSize = True
+        Me.lblOrt.Margin = New System.Windows.Forms.Padding(6, 6, 0, 0)
         Me.lblOrt.Text = "Ort"
         '
         'txtOrt
         '
         Me.txtOrt.Name = "txtOrt"
-        Me.txtOrt.Size = New System.Drawing.Size(90, 23)
+        Me.txtOrt.Size = New System.Drawing.Size(160, 23)
         '
         'lblDatum
         '
         Me.lblDatum.Name = "lblDatum"
+        Me.lblDatum.AutoSize = True
+        Me.lblDatum.Margin = New System.Windows.Forms.Padding(6, 6, 0, 0)
         Me.lblDatum.Text = "Datum"
         '
         'txtDatum
         '
         Me.txtDatum.Name = "txtDatum"
-        Me.txtDatum.Size = New System.Drawing.Size(70, 23)
+        Me.txtDatum.Size = New System.Drawing.Size(100, 23)
         '
         'lblPruefer
         '
         Me.lblPruefer.Name = "lblPruefer"
+        Me.lblPruefer.AutoSize = True
+        Me.lblPruefer.Margin = New System.Windows.Forms.Padding(6, 6, 0, 0)
         Me.lblPruefer.Text = "Prüfer"
         '
         'txtPruefer
         '
         Me.txtPruefer.Name = "txtPruefer"
-        Me.txtPruefer.Size = New System.Drawing.Size(90, 23)
+        Me.txtPruefer.Size = New System.Drawing.Size(160, 23)
         '
         'lblHeftNr
         '
         Me.lblHeftNr.Name = "lblHeftNr"
+        Me.lblHeftNr.AutoSize = True
+        Me.lblHeftNr.Margin = New System.Windows.Forms.Padding(6, 6, 0, 0)
         Me.lblHeftNr.Text = "Heft-Nr."
         '
         'txtHeftNr
         '
         Me.txtHeftNr.Name = "txtHeftNr"
-        Me.txtHeftNr.Size = New System.Drawing.Size(40, 23)
+        Me.txtHeftNr.Size = New System.Drawing.Size(60, 23)
         '
         'btnErgebnisseUebermitteln
         '
@@ -203,11 +213,19 @@ Partial Class frmAuswahl
         Me.txtAnzeige.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtAnzeige.Size = New System.Drawing.Size(1000, 170)
         '
+        'pnlAufgabenheft
+        '
+        Me.pnlAufgabenheft.AutoSize = True
+        Me.pnlAufgabenheft.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblOrt, Me.txtOrt, Me.lblDatum, Me.txtDatum, Me.lblPruefer, Me.txtPruefer, Me.lblHeftNr, Me.txtHeftNr})
+        Me.pnlAufgabenheft.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnlAufgabenheft.Name = "pnlAufgabenheft"
+        '
         'frmAuswahl
         '
         Me.ClientSize = New System.Drawing.Size(1260, 720)
         Me.Controls.Add(Me.edtAufgabenheft)
         Me.Controls.Add(Me.txtAnzeige)
+        Me.Controls.Add(Me.pnlAufgabenheft)
         Me.Controls.Add(Me.tsMain)
         Me.Name = "frmAuswahl"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
@@ -223,14 +241,14 @@ Partial Class frmAuswahl
     Friend WithEvents btnAufgabenheftErstellen As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnVorschau As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnAufgabenheftLaden As System.Windows.Forms.ToolStripButton
-    Friend WithEvents lblOrt As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents txtOrt As System.Windows.Forms.ToolStripTextBox
-    Friend WithEvents lblDatum As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents txtDatum As System.Windows.Forms.ToolStripTextBox
-    Friend WithEvents lblPruefer As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents txtPruefer As System.Windows.Forms.ToolStripTextBox
-    Friend WithEvents lblHeftNr As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents txtHeftNr As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents lblOrt As System.Windows.Forms.Label
+    Friend WithEvents txtOrt As System.Windows.Forms.TextBox
+    Friend WithEvents lblDatum As System.Windows.Forms.Label
+    Friend WithEvents txtDatum As System.Windows.Forms.TextBox
+    Friend WithEvents lblPruefer As System.Windows.Forms.Label
+    Friend WithEvents txtPruefer As System.Windows.Forms.TextBox
+    Friend WithEvents lblHeftNr As System.Windows.Forms.Label
+    Friend WithEvents txtHeftNr As System.Windows.Forms.TextBox
     Friend WithEvents btnErgebnisseUebermitteln As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnFrageSperren As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnFrageFreigeben As System.Windows.Forms.ToolStripButton
@@ -240,6 +258,7 @@ Partial Class frmAuswahl
     Friend WithEvents btnGesamtkatalog As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnInfo As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnBeenden As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnlAufgabenheft As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents edtAufgabenheft As MELTETRO.EditorAufgabenheft
     Friend WithEvents txtAnzeige As System.Windows.Forms.TextBox
 
