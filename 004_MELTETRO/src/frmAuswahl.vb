@@ -100,11 +100,18 @@ Public Class frmAuswahl
         MessageBox.Show("Das Aufgabenheft wurde unter der Nummer " & objHeft.HeftNr & " gespeichert.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
-    Private Sub btnVorschau_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnVorschau.Click
+    ''' <summary>
+    ''' True when a booklet has been created or loaded; otherwise the user is told to do that first.
+    ''' </summary>
+    Private Function AufgabenheftVorhanden() As Boolean
         If m_Aufgabenheft Is Nothing Then
             MessageBox.Show("Bitte erstellen oder laden Sie zuerst ein Aufgabenheft.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Return
         End If
+        Return m_Aufgabenheft IsNot Nothing
+    End Function
+
+    Private Sub btnVorschau_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnVorschau.Click
+        If Not AufgabenheftVorhanden() Then Return
         Using frm As New frmDruckenAufgabenheft
             frm.Aufgabenheft = m_Aufgabenheft
             frm.ShowDialog(Me)
@@ -138,10 +145,7 @@ Public Class frmAuswahl
     ''' matrix in one preview.
     ''' </summary>
     Private Sub btnDrucken_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDrucken.Click
-        If m_Aufgabenheft Is Nothing Then
-            MessageBox.Show("Bitte erstellen oder laden Sie zuerst ein Aufgabenheft.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Return
-        End If
+        If Not AufgabenheftVorhanden() Then Return
         Using frm As New frmDruckenAufgabenheftLL3(Me.WindowState, Me.Height, Me.Width, Me.Top, Me.Left)
             frm.Aufgabenheft = m_Aufgabenheft
             If Not frm.Cancelled Then frm.ShowDialog(Me)
