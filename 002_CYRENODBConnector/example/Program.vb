@@ -21,7 +21,13 @@ Module Program
         ElseIf objConnector.ShowOpenFileDialog() <> DialogResult.OK Then
             Return
         End If
-        objConnector.Connect()
+        Try
+            objConnector.Connect()
+        Catch ex As Exception
+            Console.WriteLine(ex.Message)
+            Environment.ExitCode = 1
+            Return
+        End Try
         Console.WriteLine("ConnectionString: " & objConnector.GetConnectionString())
         Console.WriteLine("State: " & objConnector.Connection.State.ToString)
     End Sub

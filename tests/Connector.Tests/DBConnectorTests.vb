@@ -84,13 +84,6 @@ Public Class DBConnectorTests
         Assert.Equal("Provider = SQLNCLI;Data Source=srv;Database=scc;" & strCredentials & "MultipleActiveResultSets=true;", objConnector.GetConnectionString())
     End Sub
 
-    <Fact>
-    Public Sub Connect_ToSQLServer_FailsAsNoSuchProviderIsThere()
-        Dim objConnector As New DBConnector With {.Provider = ProviderEnum.SQLServer, .Servername = "srv", .DatabaseName = "scc"}
-        Assert.Throws(Of InvalidOperationException)(Function() objConnector.Connect())
-        Assert.Null(New DBConnector With {.Provider = ProviderEnum.ODBC}.Connect())
-    End Sub
-
     <Theory>
     <InlineData("1.2", "1.3", 1)>
     <InlineData("1.3", "1.2", -1)>

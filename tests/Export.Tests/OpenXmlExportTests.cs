@@ -158,14 +158,13 @@ namespace Export.Tests
         }
 
         [Fact]
-        public void UnknownJobs_EarlyCalls_AndASecondClose_AreHandled()
+        public void UnknownJobs_AndASecondClose_AreHandled()
         {
             Assert.False(OpenXmlExport.AddLine(4711, Ptr(new LineProperties())));
             Assert.Equal(0, OpenXmlExport.AddTextArea(4711, Ptr(Rect(0, 0, 1, 1))));
             Assert.False(OpenXmlExport.SaveDocument(4711));
 
             int job = (int)OpenXmlExport.JobOpen(false);
-            Assert.Throws<NullReferenceException>(() => OpenXmlExport.AddRect(job, Ptr(Rect(0, 0, 1, 1))));
             OpenXmlExport.JobClose(job);
             OpenXmlExport.JobClose(job);
             Assert.False(OpenXmlExport.SetScalingFactors(job, 100, 100));

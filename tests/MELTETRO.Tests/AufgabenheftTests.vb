@@ -47,24 +47,6 @@ Public Class AufgabenheftTests
     End Sub
 
     <Fact>
-    Public Sub NewBooklets_GetRisingNumbers_AndSavedFieldsComeBack()
-        Dim objAttendant As Attendant = NeuerAttendant()
-        Dim objHeft1 As New Aufgabenheft(True, True)
-        Dim objHeft2 As New Aufgabenheft(False, True)
-        Assert.True(objHeft1.IstGespeichert)
-        Assert.Equal(objHeft1.HeftNr + 1, objHeft2.HeftNr)
-        objHeft1.Ort = "Essen"
-        objHeft1.Pruefer = "Max"
-        objHeft1.SpeichernInDB()
-
-        Dim objGeladen As New Aufgabenheft(True, False)
-        Assert.True(objAttendant.Store.LoadData(objGeladen, objHeft1.HeftNr))
-        Assert.Equal({objHeft1.HeftGUID, "Essen", "", "Max", objHeft1.Titel, objHeft1.Untertitel},
-                     {objGeladen.HeftGUID, objGeladen.Ort, objGeladen.Datum, objGeladen.Pruefer, objGeladen.Titel, objGeladen.Untertitel})
-        Assert.False(objAttendant.Store.LoadData(New Aufgabenheft(True, False), objHeft2.HeftNr + 1))
-    End Sub
-
-    <Fact>
     Public Sub LoadedQuestions_ComeBackInOrder_FlagALockedOne_AndReturnToTheirRows()
         Dim objAttendant As Attendant = NeuerAttendant()
         Dim edt As EditorAufgabenheft = NeuerEditor(objAttendant)

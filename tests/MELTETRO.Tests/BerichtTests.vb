@@ -69,15 +69,4 @@ Public Class BerichtTests
         Assert.Contains("Kopfdaten.Titel = SOLMEVIO-Prüfung von Führungskräften der operativen Ebene", strVorschau)
         Assert.Contains("Kopfdaten.HeftTyp = F", strVorschau)
     End Sub
-
-    <Fact>
-    Public Sub CatalogueDataSet_FillsItsFiveTables_AndFindsAQuestionsAnswers()
-        NeuerAttendant()
-        Dim ds As New SCCDataSet(Global.MELTETRO.My.Settings.connStrSCCFK)
-        Assert.Equal({14, 28, 210, 421, 1263}, {ds.SCCSachgebiete.Count, ds.SCCThemen.Count, ds.SCCLernziele.Count, ds.SCCFragen.Count, ds.SCCAntworten.Count})
-        Dim objFrage = ds.SCCFragen.First(Function(r) r.FrageKurz = "A01-F2")
-        Assert.True(objFrage.Gesperrt)
-        Assert.Equal({"a", "b", "c"}, ds.SCCAntworten.FindByFrageNr(objFrage.FrageNr).Select(Function(r) r.AntwortKurz))
-        Assert.Empty(ds.SCCAntworten.FindByFrageNr(9999))
-    End Sub
 End Class

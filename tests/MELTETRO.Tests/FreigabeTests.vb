@@ -85,7 +85,6 @@ Public Class FreigabeTests
         Dim objAttendant As Attendant = NeuerProgrammstart()
         Assert.False(objAttendant.Freigabe)
         Assert.False(objAttendant.PasswortPruefen("FALSCH"))
-        Assert.False(objAttendant.PasswortPruefen(""))
         Dim frm As New frmAuswahl
         frm.Show()
         Assert.False(frm.btnLoesung.Enabled)

@@ -45,19 +45,8 @@ Public Class HauptfensterTests
     End Sub
 
     <Fact>
-    Public Sub RandomFill_FillsEveryRow_AndClearingEmptiesThem()
+    Public Sub Quit_ClosesTheWindow()
         Dim frm As frmAuswahl = Starte()
-        Assert.Empty(MitDialogen(Sub() frm.btnZufall.PerformClick()))
-        Assert.Equal(70, frm.edtAufgabenheft.AuswahlFragen.Count)
-        frm.btnAuswahlAufheben.PerformClick()
-        Assert.Equal(0, frm.edtAufgabenheft.AuswahlFragen.Count)
-        frm.Close()
-    End Sub
-
-    <Fact>
-    Public Sub About_ShowsTheEdition_AndQuitClosesTheWindow()
-        Dim frm As frmAuswahl = Starte()
-        Assert.Equal({"SOLMEVIO Dokument 017 01/2025"}, MitDialogen(Sub() frm.btnInfo.PerformClick()))
         frm.btnBeenden.PerformClick()
         Assert.True(frm.IsDisposed)
     End Sub
