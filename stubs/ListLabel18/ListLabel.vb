@@ -1,10 +1,13 @@
 ' STAND-IN for the report engine evrilix.ListLabel18 (a renderer and designer that cannot be had
 ' here). Only the members the program's files call are here. Print writes a plain-text preview
-' file (.ll): the variables it was handed, then one block per record of its data source (the
-' public properties of each object with their nested lists, or the rows of each DataSet table),
-' and the result of each designer function the layout file names. PreviewFile appends such files,
-' ListLabelPreviewControl shows their text. The DOM reads the layout file and answers with
-' defaults (A4 printable area) plus the tables and fields the layout names. Design shows nothing.
+' file (.ll): the variables it was handed, then what the layout places, as a renderer would: for
+' each record of a table the layout names, the fields of its data line, then the records of its
+' nested tables (an object's list property, or a DataSet's child rows through its relations), with
+' the result of each designer function the layout calls. For each field it raises DrawTableField,
+' so the report classes' own handlers run, and writes a cell a handler drew into as "( )", or "(X)"
+' where the drawing covers its centre. PreviewFile appends such files, ListLabelPreviewControl shows
+' their text. The DOM reads the layout file and answers with defaults (A4 printable area) plus the
+' tables and fields the layout names. Design shows nothing.
 Imports System.ComponentModel
 Imports System.IO
 Imports System.Text
@@ -69,11 +72,51 @@ Namespace evrilix.ListLabel18
 
     Public Class DrawTableFieldEventArgs
         Inherits EventArgs
-        Public Property Graphics As Graphics
+        Implements IDisposable
+
+        ' Layout units (1/1000 mm) a pixel of the cell's picture.
+        Private Const Massstab As Single = 25
+        Private m_Bild As Bitmap
+        Private m_Graphics As Graphics
+
         Public Property ClipRectangle As RectangleF
         Public Property FieldIndex As Integer
         Public Property LineType As LlTableLineType
         Public Property Contents As String
+
+        ''' <summary>Draws in layout units into a picture of the cell, made on first use.</summary>
+        Public ReadOnly Property Graphics As Graphics
+            Get
+                If m_Graphics Is Nothing Then
+                    m_Bild = New Bitmap(Math.Max(1, CInt(ClipRectangle.Width / Massstab)), Math.Max(1, CInt(ClipRectangle.Height / Massstab)))
+                    m_Graphics = System.Drawing.Graphics.FromImage(m_Bild)
+                    m_Graphics.ScaleTransform(1 / Massstab, 1 / Massstab)
+                    m_Graphics.TranslateTransform(-ClipRectangle.X, -ClipRectangle.Y)
+                End If
+                Return m_Graphics
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The cell as text: "(X)" where the drawing covers its centre, "( )" where a handler drew
+        ''' elsewhere in it, else its contents.
+        ''' </summary>
+        Friend Function Zelle() As String
+            If m_Bild Is Nothing Then Return Contents
+            m_Graphics.Flush()
+            Dim bd As Imaging.BitmapData = m_Bild.LockBits(New Rectangle(0, 0, m_Bild.Width, m_Bild.Height), Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format32bppArgb)
+            Dim arrPunkte(bd.Stride * m_Bild.Height - 1) As Byte
+            Runtime.InteropServices.Marshal.Copy(bd.Scan0, arrPunkte, 0, arrPunkte.Length)
+            m_Bild.UnlockBits(bd)
+            ' The picture starts transparent; the fourth byte of each pixel is its alpha.
+            If Not Enumerable.Range(0, arrPunkte.Length \ 4).Any(Function(p) arrPunkte(4 * p + 3) <> 0) Then Return Contents
+            Return If(m_Bild.GetPixel(m_Bild.Width \ 2, m_Bild.Height \ 2).A <> 0, "(X)", "( )")
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            m_Graphics?.Dispose()
+            m_Bild?.Dispose()
+        End Sub
     End Class
 
     ''' <summary>A function the layout can call; the engine raises EvaluateFunction for each call.</summary>
@@ -121,23 +164,23 @@ Namespace evrilix.ListLabel18
             For Each kv As KeyValuePair(Of String, Object) In Variables
                 sb.AppendLine(kv.Key & " = " & Convert.ToString(kv.Value))
             Next
+            Dim prj As New Dom.ProjectList(Me)
+            Using fs As FileStream = File.OpenRead(strLayout)
+                prj.Open(fs)
+            End Using
             Dim lstFunktionen = File.ReadAllLines(strLayout).Select(Function(z) Regex.Match(z.Trim, "^(\w+)\(([^)]*)\)$")).Where(Function(m) m.Success).ToList
-            Dim iNr As Integer = 0
-            For Each objDatensatz As Datensatz In Datensaetze(DataSource)
-                iNr += 1
-                sb.AppendLine("[" & objDatensatz.Name & " " & iNr & "]")
-                sb.Append(objDatensatz.Text)
-                ' A layout line such as Seitenumbruch(Nr, 30000) calls that designer function for each
-                ' record that has the fields it names: Nr is the record's number, a name one of its
-                ' fields, anything else a number.
-                For Each m As Match In lstFunktionen
-                    Dim objFunktion = DesignerFunctions.FirstOrDefault(Function(f) f.FunctionName = m.Groups(1).Value)
-                    If objFunktion Is Nothing Then Continue For
-                    Dim lstParameter = m.Groups(2).Value.Split(","c).Select(Function(p) p.Trim).ToList
-                    If lstParameter.Any(Function(p) p <> "Nr" AndAlso Not IsNumeric(p) AndAlso Not objDatensatz.Felder.ContainsKey(p)) Then Continue For
-                    Dim arrParameter() As Object = lstParameter.Select(Function(p) If(p = "Nr", iNr, If(IsNumeric(p), CObj(Val(p)), objDatensatz.Felder(p)))).ToArray
-                    sb.AppendLine(m.Value & " = " & Convert.ToString(objFunktion.Evaluate(arrParameter)))
-                Next
+            Dim objQuelle As Object = DataSource
+            If TypeOf objQuelle Is DataProviders.ObjectDataProvider Then objQuelle = CType(objQuelle, DataProviders.ObjectDataProvider).Quelle
+            ' A top-level table of the layout is a table of the DataSet, or the list itself where it
+            ' bears the table's name; any other prints nothing.
+            For Each objTabelle As Dom.SubItemTable In prj.Objects.OfType(Of Dom.ObjectReportContainer).SelectMany(Function(c) c.SubItems).OfType(Of Dom.SubItemTable)
+                Dim lstSaetze As IEnumerable = Nothing
+                If TypeOf objQuelle Is DataSet Then
+                    If CType(objQuelle, DataSet).Tables.Contains(objTabelle.TableId) Then lstSaetze = CType(objQuelle, DataSet).Tables(objTabelle.TableId).Rows
+                ElseIf objQuelle IsNot Nothing AndAlso objQuelle.GetType.Name = objTabelle.TableId Then
+                    lstSaetze = Liste(objQuelle)
+                End If
+                Tabelle(sb, objTabelle, lstSaetze, 0, lstFunktionen)
             Next
             File.WriteAllText(Path.Combine(Pfad(tempPath), strDatei), sb.ToString)
         End Sub
@@ -149,48 +192,87 @@ Namespace evrilix.ListLabel18
             Return strPfad.Replace("\"c, Path.DirectorySeparatorChar)
         End Function
 
-        Private Class Datensatz
-            Public Name As String
-            Public Text As String
-            Public Felder As New Dictionary(Of String, Object)
-        End Class
-
-        ''' <summary>Each record with its text: a DataSet gives its tables' rows, else the list's objects.</summary>
-        Private Shared Iterator Function Datensaetze(ByVal objQuelle As Object) As IEnumerable(Of Datensatz)
-            If TypeOf objQuelle Is DataProviders.ObjectDataProvider Then objQuelle = CType(objQuelle, DataProviders.ObjectDataProvider).Quelle
-            If TypeOf objQuelle Is DataSet Then
-                For Each tbl As DataTable In CType(objQuelle, DataSet).Tables
-                    For Each row As DataRow In tbl.Rows
-                        Dim objZeile As New Datensatz With {.Name = tbl.TableName}
-                        For Each col As DataColumn In tbl.Columns
-                            objZeile.Felder(col.ColumnName) = row(col)
-                        Next
-                        objZeile.Text = String.Join("", objZeile.Felder.Select(Function(kv) kv.Key & " = " & Convert.ToString(kv.Value) & vbCrLf))
-                        Yield objZeile
-                    Next
+        ''' <summary>
+        ''' For each record: the designer functions the layout calls for it, its data line indented by
+        ''' its depth, then the records of each nested table that belong to it (an object's list of
+        ''' that name, a row's child rows through the DataSet's relation to that table).
+        ''' </summary>
+        Private Sub Tabelle(ByVal sb As StringBuilder, ByVal objTabelle As Dom.SubItemTable, ByVal lstSaetze As IEnumerable, ByVal iEbene As Integer, ByVal lstFunktionen As List(Of Match))
+            If lstSaetze Is Nothing Then Return
+            Dim iNr As Integer = 0
+            For Each objSatz As Object In lstSaetze
+                iNr += 1
+                ' A layout line such as Seitenumbruch(Nr, 30000) calls that designer function for each
+                ' record that has the fields it names (one that names none, for the top table's
+                ' records): Nr is the record's number, a name one of its fields, anything else a number.
+                For Each m As Match In lstFunktionen
+                    Dim objFunktion = DesignerFunctions.FirstOrDefault(Function(f) f.FunctionName = m.Groups(1).Value)
+                    Dim lstParameter = m.Groups(2).Value.Split(","c).Select(Function(p) p.Trim).ToList
+                    Dim lstNamen = lstParameter.Where(Function(p) p <> "Nr" AndAlso Not IsNumeric(p)).ToList
+                    If objFunktion Is Nothing OrElse If(lstNamen.Count = 0, iEbene > 0, lstNamen.Any(Function(p) Not Hat(objSatz, p))) Then Continue For
+                    Dim arrParameter() As Object = lstParameter.Select(Function(p) If(p = "Nr", iNr, If(IsNumeric(p), CObj(Val(p)), Wert(objSatz, p)))).ToArray
+                    sb.AppendLine(Space(2 * iEbene) & m.Value & " = " & Convert.ToString(objFunktion.Evaluate(arrParameter)))
                 Next
-                Return
-            End If
-            If TypeOf objQuelle Is IListSource Then objQuelle = CType(objQuelle, IListSource).GetList
-            If objQuelle Is Nothing Then Return
-            For Each obj As Object In CType(objQuelle, IEnumerable)
-                Dim sb As New StringBuilder
-                Dim objSatz As New Datensatz With {.Name = obj.GetType.Name}
-                For Each p In obj.GetType.GetProperties.Where(Function(pi) pi.GetIndexParameters.Length = 0).OrderBy(Function(pi) pi.Name)
-                    Dim objWert As Object = p.GetValue(obj)
-                    objSatz.Felder(p.Name) = objWert
-                    If TypeOf objWert Is IEnumerable AndAlso TypeOf objWert IsNot String Then
-                        sb.AppendLine(p.Name & ":")
-                        For Each objElement As Object In CType(objWert, IEnumerable)
-                            sb.AppendLine("    " & String.Join("; ", objElement.GetType.GetProperties.Where(Function(pi) pi.GetIndexParameters.Length = 0 AndAlso (pi.PropertyType.IsValueType OrElse pi.PropertyType Is GetType(String))).OrderBy(Function(pi) pi.Name).Select(Function(pi) pi.Name & " = " & Convert.ToString(pi.GetValue(objElement)))))
-                        Next
-                    Else
-                        sb.AppendLine(p.Name & " = " & Convert.ToString(objWert))
+                sb.AppendLine(Space(2 * iEbene) & Zeile(objTabelle, objSatz, iNr))
+                For Each objUnter As Dom.SubItemTable In objTabelle.SubItems.OfType(Of Dom.SubItemTable)
+                    Dim lstKinder As IEnumerable = Nothing
+                    If TypeOf objSatz Is DataRow Then
+                        Dim objRelation = CType(objSatz, DataRow).Table.ChildRelations.Cast(Of DataRelation).FirstOrDefault(Function(r) r.ChildTable.TableName = objUnter.TableId)
+                        If objRelation IsNot Nothing Then lstKinder = CType(objSatz, DataRow).GetChildRows(objRelation)
+                    ElseIf TypeOf Wert(objSatz, objUnter.TableId) Is IEnumerable AndAlso TypeOf Wert(objSatz, objUnter.TableId) IsNot String Then
+                        lstKinder = Liste(Wert(objSatz, objUnter.TableId))
                     End If
+                    Tabelle(sb, objUnter, lstKinder, iEbene + 1, lstFunktionen)
                 Next
-                objSatz.Text = sb.ToString
-                Yield objSatz
             Next
+        End Sub
+
+        ''' <summary>
+        ''' The data line, its cells two spaces apart. DrawTableField is raised for each field in its
+        ''' order, with its cell from the layout widths (1/1000 mm) and a line height of half the
+        ''' font size in mm. A field "Table.Name" shows that field of the record, "Nr" the record's
+        ''' number, a quoted text the text; any other, nothing.
+        ''' </summary>
+        Private Function Zeile(ByVal objTabelle As Dom.SubItemTable, ByVal objSatz As Object, ByVal iNr As Integer) As String
+            Dim lstFelder = objTabelle.Lines.Data(0).Fields.OfType(Of Dom.TableFieldText).ToList
+            Dim sngHoehe As Single = CSng(lstFelder.Select(Function(f) Val(f.Font.Size)).DefaultIfEmpty(10).Max * 500)
+            Dim sngX As Single = 0
+            Dim lstZellen As New List(Of String)
+            For i As Integer = 0 To lstFelder.Count - 1
+                Dim strFeld As String = lstFelder(i).Contents
+                Dim strInhalt As String = ""
+                If strFeld = "Nr" Then
+                    strInhalt = iNr.ToString
+                ElseIf strFeld.Length > 1 AndAlso strFeld.StartsWith("""") AndAlso strFeld.EndsWith("""") Then
+                    strInhalt = strFeld.Substring(1, strFeld.Length - 2)
+                ElseIf strFeld.StartsWith(objTabelle.TableId & ".") Then
+                    strInhalt = Convert.ToString(Wert(objSatz, strFeld.Substring(objTabelle.TableId.Length + 1))).Replace(vbCrLf, " ").Replace(vbLf, " ")
+                End If
+                Using e As New DrawTableFieldEventArgs With {.LineType = LlTableLineType.Body, .FieldIndex = i, .Contents = strInhalt,
+                                                            .ClipRectangle = New RectangleF(sngX, 0, CSng(Val(lstFelder(i).Width)), sngHoehe)}
+                    RaiseEvent DrawTableField(Me, e)
+                    lstZellen.Add(e.Zelle)
+                End Using
+                sngX += CSng(Val(lstFelder(i).Width))
+            Next
+            Return String.Join("  ", lstZellen)
+        End Function
+
+        Private Shared Function Liste(ByVal objListe As Object) As IEnumerable
+            If TypeOf objListe Is IListSource Then Return CType(objListe, IListSource).GetList
+            Return CType(objListe, IEnumerable)
+        End Function
+
+        Private Shared Function Hat(ByVal objSatz As Object, ByVal strName As String) As Boolean
+            If TypeOf objSatz Is DataRow Then Return CType(objSatz, DataRow).Table.Columns.Contains(strName)
+            Return objSatz.GetType.GetProperties.Any(Function(p) p.Name = strName AndAlso p.GetIndexParameters.Length = 0)
+        End Function
+
+        ''' <summary>A column of a row or a property of an object; Nothing where it has none.</summary>
+        Private Shared Function Wert(ByVal objSatz As Object, ByVal strName As String) As Object
+            If Not Hat(objSatz, strName) Then Return Nothing
+            If TypeOf objSatz Is DataRow Then Return CType(objSatz, DataRow)(strName)
+            Return objSatz.GetType.GetProperties.First(Function(p) p.Name = strName AndAlso p.GetIndexParameters.Length = 0).GetValue(objSatz)
         End Function
     End Class
 

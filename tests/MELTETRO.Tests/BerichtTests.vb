@@ -27,8 +27,20 @@ Public Class BerichtTests
         Assert.Contains("Kopfdaten.Pruefer = Max Muster", strVorschau)
         Assert.Contains("Kopfdaten.Datum = " & vbLf, strVorschau)
         Assert.Contains("Optionen.b_Freigabe = False", strVorschau)
-        Assert.Equal(3 * 70, Regex.Matches(strVorschau, "\[Frage \d+\]").Count)
-        Assert.Contains("[Frage 70]", strVorschau)
+        ' Question part: each question's code and text, its answers below; no object internals.
+        Assert.Equal(70, Regex.Matches(strVorschau, "^[A-N]\d\d-[MF]\d  Welche Aussage .*\?$", RegexOptions.Multiline).Count)
+        Assert.Equal(3 * 70, Regex.Matches(strVorschau, "^  [a-c]  Antwort [a-c] zu Frage [A-N]\d\d-[MF]\d$", RegexOptions.Multiline).Count)
+        Assert.DoesNotContain("IntID", strVorschau)
+        ' Answer sheet: one line a question, empty circles for a to d and the points.
+        Assert.Equal(70, Regex.Matches(strVorschau, "^\d+  \( \)  \( \)  \( \)  \( \)  \( \)$", RegexOptions.Multiline).Count)
+        ' Solution matrix: the oval of the catalogue's correct answer is filled.
+        Dim ds As New SCCDataSet(Global.MELTETRO.My.Settings.connStrSCCFK)
+        Dim lstZeilen = Regex.Matches(strVorschau, "^(\d+)  (\S+)  [MF]  (\(.\)  \(.\)  \(.\)  \(.\))  \( \)$", RegexOptions.Multiline).Cast(Of Match).ToList
+        Assert.Equal(Enumerable.Range(1, 70).Select(Function(i) i.ToString), lstZeilen.Select(Function(m) m.Groups(1).Value))
+        For Each m As Match In lstZeilen
+            Dim iRichtig As Integer = "abcd".IndexOf(ds.SCCFragen.First(Function(r) r.FrageKurz = m.Groups(2).Value).Richtig)
+            Assert.Equal(String.Join("  ", "abcd".Select(Function(c, i) If(i = iRichtig, "(X)", "( )"))), m.Groups(3).Value)
+        Next
         frm.Close()
     End Sub
 
@@ -46,10 +58,16 @@ Public Class BerichtTests
                     End Sub)
         Dim iLoesungen As Integer = strVorschau.IndexOf("[Variablen]", 10)
         Assert.True(iLoesungen > 0)
-        Assert.Equal(421, Regex.Matches(strVorschau.Substring(0, iLoesungen), "\[SCCFragen \d+\]").Count)
-        Assert.Equal(421, Regex.Matches(strVorschau.Substring(iLoesungen), "\[SCCFragen \d+\]").Count)
-        Assert.Contains("FrageKurz = N12-M1", strVorschau)
-        Assert.Contains("Katalogtitel = Führungskräfte der operativen Ebene", strVorschau)
+        Dim strKatalog As String = strVorschau.Substring(0, iLoesungen)
+        Assert.Contains("Katalogtitel = Führungskräfte der operativen Ebene", strKatalog)
+        ' Area, topic, Lernziel, question and answer, each below the one it belongs to.
+        Assert.Equal("ABCDEFGHIJKLMN", String.Concat(Regex.Matches(strKatalog, "^([A-N])  ", RegexOptions.Multiline).Cast(Of Match).Select(Function(m) m.Groups(1).Value)))
+        Assert.Matches("\nN  [^\n]+\n  N1  [^\n]+\n    N01  [^\n]+\n(      Seitenumbruch[^\n]+\n)?      N01-F1  [^\n]+\n        a  Antwort a zu Frage N01-F1\n", strKatalog)
+        Assert.Equal(421, Regex.Matches(strKatalog, "^      [A-N]\d\d-[MF]\d  ", RegexOptions.Multiline).Count)
+        Assert.Equal(3 * 421, Regex.Matches(strKatalog, "^        [a-c]  Antwort", RegexOptions.Multiline).Count)
+        ' Then each question's correct answer.
+        Assert.Equal(421, Regex.Matches(strVorschau.Substring(iLoesungen), "^[A-N]\d\d-[MF]\d  [a-c]$", RegexOptions.Multiline).Count)
+        Assert.Contains(vbLf & "A01-F2  a", strVorschau.Substring(iLoesungen))
         frm.Close()
     End Sub
 
