@@ -219,8 +219,9 @@ Namespace evrilix.ListLabel18
                     If TypeOf objSatz Is DataRow Then
                         Dim objRelation = CType(objSatz, DataRow).Table.ChildRelations.Cast(Of DataRelation).FirstOrDefault(Function(r) r.ChildTable.TableName = objUnter.TableId)
                         If objRelation IsNot Nothing Then lstKinder = CType(objSatz, DataRow).GetChildRows(objRelation)
-                    ElseIf TypeOf Wert(objSatz, objUnter.TableId) Is IEnumerable AndAlso TypeOf Wert(objSatz, objUnter.TableId) IsNot String Then
-                        lstKinder = Liste(Wert(objSatz, objUnter.TableId))
+                    Else
+                        Dim objListe As Object = Wert(objSatz, objUnter.TableId)
+                        If TypeOf objListe Is IEnumerable AndAlso TypeOf objListe IsNot String Then lstKinder = Liste(objListe)
                     End If
                     Tabelle(sb, objUnter, lstKinder, iEbene + 1, lstFunktionen)
                 Next
@@ -265,14 +266,17 @@ Namespace evrilix.ListLabel18
 
         Private Shared Function Hat(ByVal objSatz As Object, ByVal strName As String) As Boolean
             If TypeOf objSatz Is DataRow Then Return CType(objSatz, DataRow).Table.Columns.Contains(strName)
-            Return objSatz.GetType.GetProperties.Any(Function(p) p.Name = strName AndAlso p.GetIndexParameters.Length = 0)
+            Return Eigenschaft(objSatz, strName) IsNot Nothing
+        End Function
+
+        Private Shared Function Eigenschaft(ByVal objSatz As Object, ByVal strName As String) As Reflection.PropertyInfo
+            Return objSatz.GetType.GetProperties.FirstOrDefault(Function(p) p.Name = strName AndAlso p.GetIndexParameters.Length = 0)
         End Function
 
         ''' <summary>A column of a row or a property of an object; Nothing where it has none.</summary>
         Private Shared Function Wert(ByVal objSatz As Object, ByVal strName As String) As Object
-            If Not Hat(objSatz, strName) Then Return Nothing
-            If TypeOf objSatz Is DataRow Then Return CType(objSatz, DataRow)(strName)
-            Return objSatz.GetType.GetProperties.First(Function(p) p.Name = strName AndAlso p.GetIndexParameters.Length = 0).GetValue(objSatz)
+            If TypeOf objSatz Is DataRow Then Return If(Hat(objSatz, strName), CType(objSatz, DataRow)(strName), Nothing)
+            Return Eigenschaft(objSatz, strName)?.GetValue(objSatz)
         End Function
     End Class
 
