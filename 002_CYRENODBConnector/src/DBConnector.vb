@@ -61,7 +61,7 @@ Public Class DBConnector
         ' the file is missing.
         GetOLEDBProviderAccess()
         m_ConnectionString = "Provider = " & m_OLEDBProvider & ";"
-        m_ConnectionString = m_ConnectionString & "Data Source=" & m_Filename & ";"
+        m_ConnectionString = m_ConnectionString & "Data Source=" & QuoteConnectionValue(m_Filename) & ";"
         nMode = 0
         ' 12 = share exclusive, 1 = read
         If m_Exclusive Then nMode = nMode + 12
@@ -69,9 +69,18 @@ Public Class DBConnector
         ' nMode is used as a Boolean, so Mode is left out when it is 0. Exclusive plus ReadOnly
         ' gives 12 + 1 = 13, written as "Mode=13;".
         If nMode Then m_ConnectionString = m_ConnectionString & "Mode=" & nMode.ToString & ";"
-        If m_Username <> "" Then m_ConnectionString = m_ConnectionString & "User Id=" & m_Username & ";"
-        If m_Password <> "" Then m_ConnectionString = m_ConnectionString & "Jet OLEDB:Database Password=" & m_Password & ";"
+        If m_Username <> "" Then m_ConnectionString = m_ConnectionString & "User Id=" & QuoteConnectionValue(m_Username) & ";"
+        If m_Password <> "" Then m_ConnectionString = m_ConnectionString & "Jet OLEDB:Database Password=" & QuoteConnectionValue(m_Password) & ";"
     End Sub
+
+    ''' <summary>
+    ''' A value that holds a ';', a quote or outer spaces is put in double quotes, its own double
+    ''' quotes doubled, so that it stays one value of the connection string. Others stay as they are.
+    ''' </summary>
+    Private Shared Function QuoteConnectionValue(ByVal strValue As String) As String
+        If strValue Is Nothing OrElse (strValue.IndexOfAny(New Char() {";"c, """"c, "'"c}) < 0 AndAlso strValue = strValue.Trim) Then Return strValue
+        Return """" & strValue.Replace("""", """""") & """"
+    End Function
 
     Private Sub BuildConnectionStringODBC()
     End Sub
@@ -83,15 +92,15 @@ Public Class DBConnector
         m_OLEDBProvider = "SQLNCLI"
         ' The provider here is always SQLNCLI, whatever SelectedOLEDBProvider held before.
         m_ConnectionString = "Provider = " & m_OLEDBProvider & ";"
-        m_ConnectionString = m_ConnectionString & "Data Source=" & m_Servername & ";"
-        m_ConnectionString = m_ConnectionString & "Database=" & m_DatabaseName & ";"
+        m_ConnectionString = m_ConnectionString & "Data Source=" & QuoteConnectionValue(m_Servername) & ";"
+        m_ConnectionString = m_ConnectionString & "Database=" & QuoteConnectionValue(m_DatabaseName) & ";"
         ' Any other Authentication value adds no credentials to the string.
         Select Case m_Authentication
             Case AuthenticationEnum.WINDOWS
                 m_ConnectionString = m_ConnectionString & "Integrated Security=SSPI;"
             Case AuthenticationEnum.SQLSERVER
-                m_ConnectionString = m_ConnectionString & "User ID=" & m_Username & ";"
-                m_ConnectionString = m_ConnectionString & "Password=" & m_Password & ";"
+                m_ConnectionString = m_ConnectionString & "User ID=" & QuoteConnectionValue(m_Username) & ";"
+                m_ConnectionString = m_ConnectionString & "Password=" & QuoteConnectionValue(m_Password) & ";"
         End Select
         m_ConnectionString = m_ConnectionString & "MultipleActiveResultSets=true;"
     End Sub
@@ -237,20 +246,21 @@ Public Class DBConnector
 
         ' open the access-file via binary-reader
         reader = New BinaryReader(File.Open(m_Filename, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+        Try
+            '   bypass first four byte
+            reader.ReadBytes(4)
 
-        '   bypass first four byte
-        reader.ReadBytes(4)
-
-        ' get next 15 characters to strSig
-        strSig = ""
-        ' Header bytes 4 to 18 hold the engine signature. A file shorter than 19 bytes makes
-        ' ReadByte throw EndOfStreamException.
-        For idx = 1 To 15
-            inByte = reader.ReadByte
-            strSig = strSig + Chr(inByte)
-        Next
-
-        reader.Close()
+            ' get next 15 characters to strSig
+            strSig = ""
+            ' Header bytes 4 to 18 hold the engine signature. A file shorter than 19 bytes makes
+            ' ReadByte throw EndOfStreamException; the file is closed all the same.
+            For idx = 1 To 15
+                inByte = reader.ReadByte
+                strSig = strSig + Chr(inByte)
+            Next
+        Finally
+            reader.Close()
+        End Try
 
         ' check signature and based on signature determine ole-provider
         ' standard jet db: jet-provider
@@ -304,6 +314,7 @@ Public Class DBConnector
             m_Filename = frm.Filename
             m_Password = frm.Password
         End If
+        frm.Dispose()
         ShowLoginDlgJet = ret
     End Function
 
@@ -316,6 +327,7 @@ Public Class DBConnector
 
         frm.Text = m_TitleLoginDialog
         ret = frm.ShowDialog()
+        frm.Dispose()
         ShowLoginDlgODBC = ret
     End Function
 
@@ -339,6 +351,7 @@ Public Class DBConnector
             m_Password = frm.Password
         End If
 
+        frm.Dispose()
         ShowLoginDlgSQLServer = ret
     End Function
 

@@ -54,16 +54,11 @@ Namespace OleDb
         ''' ignored. Only the Jet and ACE providers, or none, are stood in for.
         ''' </summary>
         Public Sub Open()
-            Dim strProvider As String = ""
-            Dim strFile As String = ""
-            For Each strPart As String In If(m_ConnectionString, "").Split(";"c)
-                Dim idx As Integer = strPart.IndexOf("="c)
-                If idx < 0 Then Continue For
-                Select Case strPart.Substring(0, idx).Trim.ToLowerInvariant
-                    Case "provider" : strProvider = strPart.Substring(idx + 1).Trim
-                    Case "data source" : strFile = strPart.Substring(idx + 1).Trim
-                End Select
-            Next
+            ' Read as a connection string, so a quoted value may hold ';' and quotes.
+            Dim csb As New System.Data.Common.DbConnectionStringBuilder With {.ConnectionString = If(m_ConnectionString, "")}
+            Dim objWert As Object = Nothing
+            Dim strProvider As String = If(csb.TryGetValue("provider", objWert), CStr(objWert), "")
+            Dim strFile As String = If(csb.TryGetValue("data source", objWert), CStr(objWert), "")
             If strProvider <> "" AndAlso Not strProvider.StartsWith("Microsoft.Jet.OLEDB", StringComparison.OrdinalIgnoreCase) _
                 AndAlso Not strProvider.StartsWith("Microsoft.ACE.OLEDB", StringComparison.OrdinalIgnoreCase) Then
                 Throw New InvalidOperationException("The '" & strProvider & "' provider is not registered on the local machine.")
@@ -72,7 +67,7 @@ Namespace OleDb
             If strDataDirectory Is Nothing Then strDataDirectory = AppDomain.CurrentDomain.BaseDirectory
             strFile = strFile.Replace("|DataDirectory|", strDataDirectory).Replace("\"c, Path.DirectorySeparatorChar)
             If Not File.Exists(strFile) Then Throw New FileNotFoundException("Could not find file '" & strFile & "'.", strFile)
-            m_Inner = New SqliteConnection("Data Source=" & strFile)
+            m_Inner = New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = strFile}.ConnectionString)
             m_Inner.Open()
         End Sub
 

@@ -17,15 +17,20 @@ Public Class DBConnectorTests
         Return New DBConnector With {.Provider = ProviderEnum.Jet, .Filename = strFile}
     End Function
 
-    <Fact>
-    Public Sub Connect_OpensSqliteFile_AndReadsARowBack()
-        Dim strFile As String = Path.GetTempFileName()
-        Using cn As New SqliteConnection("Data Source=" & strFile)
+    ''' <summary>Makes strFile an SQLite file with one row in Info.</summary>
+    Private Shared Function SqliteFile(ByVal strFile As String) As String
+        Using cn As New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = strFile}.ConnectionString)
             cn.Open()
             Using cmd As New SqliteCommand("CREATE TABLE Info(Name TEXT, Version TEXT); INSERT INTO Info VALUES('Katalog', '2.0')", cn)
                 cmd.ExecuteNonQuery()
             End Using
         End Using
+        Return strFile
+    End Function
+
+    <Fact>
+    Public Sub Connect_OpensSqliteFile_AndReadsARowBack()
+        Dim strFile As String = SqliteFile(Path.GetTempFileName())
         Dim objConnector As DBConnector = AccessConnector(strFile)
 
         Dim cn2 As OleDb.OleDbConnection = objConnector.Connect()
@@ -72,6 +77,18 @@ Public Class DBConnectorTests
         objConnector.UserName = "admin"
         objConnector.Password = "geheim"
         Assert.EndsWith(";User Id=admin;Jet OLEDB:Database Password=geheim;", objConnector.GetConnectionString())
+    End Sub
+
+    <Fact>
+    Public Sub Connect_FileAndPasswordWithSemicolonOrQuote_StayOneValue()
+        Dim strFile As String = SqliteFile(Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "Prüfung;" & Guid.NewGuid.ToString("N"))).FullName, "kat.dat"))
+        Dim objConnector As DBConnector = AccessConnector(strFile)
+        objConnector.Password = "ge;h""eim"
+
+        Assert.Equal(ConnectionState.Open, objConnector.Connect().State)
+        Dim csb As New Data.Common.DbConnectionStringBuilder With {.ConnectionString = objConnector.GetConnectionString()}
+        Assert.Equal(strFile, csb("Data Source"))
+        Assert.Equal("ge;h""eim", csb("Jet OLEDB:Database Password"))
     End Sub
 
     <Theory>
