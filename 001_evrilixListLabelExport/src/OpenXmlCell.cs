@@ -75,8 +75,8 @@ namespace evrilix.ListLabel.Export
         }
 
         /// <summary>
-        /// Properties are appended in a fixed order: borders, width, colour, margin, then alignment
-        /// and merge.
+        /// Borders, width, colour, margin, then alignment and merge are set as properties, so each
+        /// takes its place in the schema's order.
         /// </summary>
         public void Serialize(DocumentFormat.OpenXml.OpenXmlElement element)
         {
@@ -97,9 +97,9 @@ namespace evrilix.ListLabel.Export
             {
                 // Vertically merged cells also get centred vertical alignment.
                 TableCellVerticalAlignment cellAlignment = new TableCellVerticalAlignment() { Val = TableVerticalAlignmentValues.Center };
-                _cellProperties.Append(cellAlignment);
-                // Adds the element object itself, so a cell should be serialized only once.
-                _cellProperties.Append(_verticalMerge);
+                _cellProperties.TableCellVerticalAlignment = cellAlignment;
+                // Sets the element object itself, so a cell should be serialized only once.
+                _cellProperties.VerticalMerge = _verticalMerge;
             }
 
             if (_cellProperties != null)

@@ -81,13 +81,14 @@ namespace evrilix.ListLabel.Export
 
             try
             {
-                // The resolver is hooked only when the counter first reaches 1; JobClose sets _job
-                // back to 0, so the next JobOpen also reaches 1 and hooks it again.
+                // The resolver is hooked when the counter reaches 1; JobClose sets _job back to 0
+                // once no job is left open, so the next JobOpen reaches 1 again and unhooks it first.
                 _job = Interlocked.Increment(ref _job);
 
                 if (_job == 1)
                 {
                     // Initialize assembly resolver one time!
+                    AppDomain.CurrentDomain.AssemblyResolve -= new ResolveEventHandler(currentDomain_AssemblyResolve);
                     AppDomain.CurrentDomain.AssemblyResolve += new ResolveEventHandler(currentDomain_AssemblyResolve);
                 }
 
@@ -192,8 +193,9 @@ namespace evrilix.ListLabel.Export
                     _configs.Remove(job);
                 }
 
-                // Closing any job resets the shared counter and the text box id for all jobs.
-                _job = 0;
+                // Closing the last open job resets the shared counter, so ids of open jobs are
+                // never given again; closing any job resets the text box id.
+                if (_configs.Count == 0) _job = 0;
                 _textBoxId = 0;
             }
             catch (Exception ex)
@@ -213,9 +215,7 @@ namespace evrilix.ListLabel.Export
             {
                 if (_configs.ContainsKey(job) && !String.IsNullOrEmpty(path))
                 {
-                    // The log line goes to the listener of _job rather than the job parameter, so
-                    // both must match for logging to reach the right job.
-                    _configs[_job].ExportTraceListener.WriteLine("CreateDocument Path -> " + path);
+                    _configs[job].ExportTraceListener.WriteLine("CreateDocument Path -> " + path);
 
                     try
                     {
@@ -223,17 +223,17 @@ namespace evrilix.ListLabel.Export
 
                         retVal = true;
 
-                        if (!String.IsNullOrEmpty(path) && _job > 0)
+                        if (!String.IsNullOrEmpty(path) && job > 0)
                         {
-                            _configs[_job].ExportTraceListener.WriteLine("CreateDocument SUCCEEDED -> " + path + " Job -> " + job);
+                            _configs[job].ExportTraceListener.WriteLine("CreateDocument SUCCEEDED -> " + path + " Job -> " + job);
                         }
 
                     }
                     catch (IOException)
                     {
-                        if (!String.IsNullOrEmpty(path) && _job > 0)
+                        if (!String.IsNullOrEmpty(path) && job > 0)
                         {
-                            _configs[_job].ExportTraceListener.WriteLine("CreateDocument FAILED -> " + path + " Job -> " + job);
+                            _configs[job].ExportTraceListener.WriteLine("CreateDocument FAILED -> " + path + " Job -> " + job);
                         }
 
                         retVal = false;
@@ -241,11 +241,11 @@ namespace evrilix.ListLabel.Export
                 }
                 else
                 {
-                    // This branch indexes _configs by _job even when the job was not found, which
-                    // throws when _job has no entry.
-                    if (String.IsNullOrEmpty(path) || _job <= 0)
+                    // An empty path of a known job is logged to that job; an unknown job has no
+                    // listener and only gets false.
+                    if ((String.IsNullOrEmpty(path) || job <= 0) && _configs.ContainsKey(job))
                     {
-                        _configs[_job].ExportTraceListener.WriteLine("CreateDocument FAILED -> " + path + " Job -> " + job);
+                        _configs[job].ExportTraceListener.WriteLine("CreateDocument FAILED -> " + path + " Job -> " + job);
                     }
                 }
             }
@@ -272,8 +272,8 @@ namespace evrilix.ListLabel.Export
                 {
                     _configs[job].ExportTraceListener.WriteLine(">>> SaveDocument");
 
-                    // The document is saved before the grid spans are appended below, so this loop
-                    // only changes the in-memory cell properties.
+                    // The cells get their property block when Save serializes them; the grid spans
+                    // appended below reach the file when JobClose disposes the document.
                     _configs[job].Document.Save();
                     // Sorting the distinct cell edges turns them into grid-column boundaries
                     // across all rows.
@@ -303,7 +303,7 @@ namespace evrilix.ListLabel.Export
 
                                 GridSpan gridSpan = new GridSpan() { Val = span };
 
-                                cells.Key.TableCell.TableCellProperties.Append(gridSpan);
+                                cells.Key.TableCell.TableCellProperties.GridSpan = gridSpan;
                             }
                         }
                     }
@@ -985,14 +985,13 @@ namespace evrilix.ListLabel.Export
 
                             if (properties.marginTop > 0)
                             {
-                                // This subtraction happens on an unsigned value, so the margins
-                                // together must not exceed the row height.
-                                table.Rows[(int)table.CurrentRow - 1].RowHeight -= (uint)UnitConverter.MillimeterToDxa(properties.marginTop);
+                                // The height is unsigned: margins higher than the row leave it at 0.
+                                table.Rows[(int)table.CurrentRow - 1].RowHeight -= Math.Min(table.Rows[(int)table.CurrentRow - 1].RowHeight, (uint)UnitConverter.MillimeterToDxa(properties.marginTop));
                             }
 
                             if (properties.marginBottom > 0)
                             {
-                                table.Rows[(int)table.CurrentRow - 1].RowHeight -= (uint)UnitConverter.MillimeterToDxa(properties.marginBottom);
+                                table.Rows[(int)table.CurrentRow - 1].RowHeight -= Math.Min(table.Rows[(int)table.CurrentRow - 1].RowHeight, (uint)UnitConverter.MillimeterToDxa(properties.marginBottom));
                             }
 
                             _configs[job].ExportTraceListener.WriteLine("New Row Height: " + table.Rows[(int)table.CurrentRow - 1].RowHeight.ToString());
@@ -1014,7 +1013,7 @@ namespace evrilix.ListLabel.Export
                     {
                         if (!_configs[job].MergeStarted)
                         {
-                            _configs[job].LastTableCell.VerticalMerge = new VerticalMerge { Val = MergedCellValues.Continue };
+                            _configs[job].LastTableCell.VerticalMerge = new VerticalMerge { Val = MergedCellValues.Restart };
                             _configs[job].MergeStarted = true;
                         }
                         else
@@ -1126,9 +1125,9 @@ namespace evrilix.ListLabel.Export
                                         break;
                                 }
 
-                                // Alignment and rotation are appended once per paragraph, so
-                                // multi-line text adds repeated elements to the same cell.
-                                _configs[job].LastTableCell.TableCellProperties.Append(verticalAlign);
+                                // Set, not appended, so multi-line text leaves one alignment and
+                                // one rotation in the cell's properties.
+                                _configs[job].LastTableCell.TableCellProperties.TableCellVerticalAlignment = verticalAlign;
                             }
 
                             // For whatever reason, the only rotate value that is supported is 90.
@@ -1138,7 +1137,7 @@ namespace evrilix.ListLabel.Export
 
                                     _configs[job].ExportTraceListener.WriteLine("Rotation -> 90");
 
-                                    _configs[job].LastTableCell.TableCellProperties.Append(new TextDirection() { Val = TextDirectionValues.TopToBottomRightToLeftRotated });
+                                    _configs[job].LastTableCell.TableCellProperties.TextDirection = new TextDirection() { Val = TextDirectionValues.TopToBottomRightToLeftRotated };
 
                                     break;
                             }

@@ -18,7 +18,7 @@ namespace evrilix.ListLabel.Export
 
         public void Serialize(TableCellProperties properties)
         {
-            properties.Append(new TableCellWidth() { Width = ((int)UnitConverter.MillimeterToDxa(CellWidth)).ToString(), Type = TableWidthUnitValues.Dxa });
+            properties.TableCellWidth = new TableCellWidth() { Width = ((int)UnitConverter.MillimeterToDxa(CellWidth)).ToString(), Type = TableWidthUnitValues.Dxa };
         }
     }
 
@@ -32,7 +32,7 @@ namespace evrilix.ListLabel.Export
         public void Serialize(TableCellProperties properties)
         {
             if (Color != null)
-                properties.Append(new Shading() { Val = ShadingPatternValues.Clear, Color = "auto", Fill = Color.ToString(false) });
+                properties.Shading = new Shading() { Val = ShadingPatternValues.Clear, Color = "auto", Fill = Color.ToString(false) };
         }
     }
 
@@ -53,11 +53,11 @@ namespace evrilix.ListLabel.Export
 
         public void Serialize(TableCellProperties properties)
         {
-            properties.Append(new TableCellMargin(
+            properties.TableCellMargin = new TableCellMargin(
                 new TopMargin() { Width = Dxa(_top), Type = TableWidthUnitValues.Dxa },
                 new LeftMargin() { Width = Dxa(_left), Type = TableWidthUnitValues.Dxa },
                 new BottomMargin() { Width = Dxa(_bottom), Type = TableWidthUnitValues.Dxa },
-                new RightMargin() { Width = Dxa(_right), Type = TableWidthUnitValues.Dxa }));
+                new RightMargin() { Width = Dxa(_right), Type = TableWidthUnitValues.Dxa });
         }
 
         private static string Dxa(double millimeter)
@@ -101,8 +101,8 @@ namespace evrilix.ListLabel.Export
 
         public void Serialize(TableCellProperties properties)
         {
-            properties.Append(new TableCellBorders(BorderTop.Create<TopBorder>(), BorderLeft.Create<LeftBorder>(),
-                BorderBottom.Create<BottomBorder>(), BorderRight.Create<RightBorder>()));
+            properties.TableCellBorders = new TableCellBorders(BorderTop.Create<TopBorder>(), BorderLeft.Create<LeftBorder>(),
+                BorderBottom.Create<BottomBorder>(), BorderRight.Create<RightBorder>());
         }
     }
 }

@@ -46,7 +46,7 @@ namespace evrilix.ListLabel.Export
 					default: justification.Val = JustificationValues.Left; break;
 				}
 
-				pp.Append(justification);
+				pp.Justification = justification;
 
 				// we set a paragraph distance of 10 to get a better layout
 				// see: http://msdn.microsoft.com/en-us/library/documentformat.openxml.wordprocessing.spacingbetweenlines.aspx
@@ -57,7 +57,7 @@ namespace evrilix.ListLabel.Export
 					LineRule = LineSpacingRuleValues.Exact
 				};
 
-				pp.Append(lineSpacing);
+				pp.SpacingBetweenLines = lineSpacing;
 
 				p.Append(pp);
 				// The properties must be appended before the run, since paragraph properties have

@@ -181,9 +181,10 @@ namespace evrilix.ListLabel.Export
 			f.Color = new Color() { Val = _fontColor.ToString(false) };
 
 			// The same font name is set for ASCII, high ANSI and complex-script text so all of
-			// them render in one face; East Asian text is not covered.
+			// them render in one face; East Asian text is not covered. Set as a property, it takes
+			// its place before the other run properties, as the schema wants.
 			var fonts = new RunFonts() { Ascii = _fontName, HighAnsi = _fontName, ComplexScript = _fontName };
-			f.Append(fonts);
+			f.RunFonts = fonts;
 			return f;
 		}
 	}

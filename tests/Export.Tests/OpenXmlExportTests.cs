@@ -3,6 +3,7 @@ using System.Drawing;
 using System.IO;
 using System.Linq;
 using System.Runtime.InteropServices;
+using System.Text.RegularExpressions;
 using DocumentFormat.OpenXml.Packaging;
 using evrilix.ListLabel.Export;
 using Xunit;
@@ -121,15 +122,30 @@ namespace Export.Tests
                 OpenXmlExport.AddRow(job, table, true, Ptr(Rect(20, 120, 120, 130)));
                 OpenXmlExport.AddCell(job, table, Ptr(Rect(20, 120, 120, 130)));
                 OpenXmlExport.AddDummyToCell(job);
+                OpenXmlExport.AddRow(job, table, true, Ptr(Rect(20, 130, 120, 140)));
+                RectProperties merged = Rect(20, 130, 70, 140);
+                merged.verticalMerge = true;
+                OpenXmlExport.AddCell(job, table, Ptr(merged));
+                OpenXmlExport.AddCell(job, table, Ptr(Rect(70, 130, 120, 140)));
+                ParagraphProperties lines = Text("oben\nunten");
+                lines.verticalAlignment = 1;
+                lines.rotation = 90;
+                OpenXmlExport.AddTextToCell(job, Ptr(lines));
                 Assert.True(OpenXmlExport.SaveTable(job, table));
                 Assert.False(OpenXmlExport.SaveTable(job, table + 1));
             });
-            Assert.Equal(2, body.Split(new[] { "<w:tr>" }, StringSplitOptions.None).Length - 1);
+            Assert.Equal(3, body.Split(new[] { "<w:tr>" }, StringSplitOptions.None).Length - 1);
             Assert.Contains("<w:t>Zelle 70</w:t>", body);
             Assert.Contains("<w:gridSpan w:val=\"2\" />", body);
             Assert.Contains("w:fill=\"FFFF00\"", body);
             Assert.Contains("<w:tcW w:w=\"2834\" w:type=\"dxa\" />", body);
             Assert.Contains("<w:trHeight w:val=\"566\" w:hRule=\"exact\" />", body);
+            // A merge starts at its first cell; a cell of two lines keeps one alignment and one
+            // rotation; the font comes first in a run's properties.
+            Assert.Contains("<w:vMerge w:val=\"restart\" />", body);
+            Assert.Equal(2, Regex.Matches(body, "<w:vAlign ").Count);
+            Assert.Single(Regex.Matches(body, "<w:textDirection "));
+            Assert.Contains("<w:rPr><w:rFonts w:ascii=\"Arial\"", body);
         }
 
         [Fact]
@@ -168,6 +184,15 @@ namespace Export.Tests
             OpenXmlExport.JobClose(job);
             OpenXmlExport.JobClose(job);
             Assert.False(OpenXmlExport.SetScalingFactors(job, 100, 100));
+
+            // Closing one of two open jobs gives no id twice, and the other job goes on.
+            int first = (int)OpenXmlExport.JobOpen(false);
+            OpenXmlExport.JobClose((int)OpenXmlExport.JobOpen(false));
+            int third = (int)OpenXmlExport.JobOpen(false);
+            Assert.True(third > 0 && third != first);
+            Assert.True(OpenXmlExport.CreateDocument(first, Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".docx")));
+            OpenXmlExport.JobClose(first);
+            OpenXmlExport.JobClose(third);
         }
     }
 }
