@@ -403,7 +403,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("A", 5, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -419,7 +419,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("B", 5, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
 
@@ -434,7 +434,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("C", 5, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
 
@@ -450,7 +450,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("D", 5, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -466,7 +466,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("E", 5, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -481,7 +481,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("F", 6, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -495,7 +495,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("G", 2, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -513,7 +513,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("H", 7, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -528,7 +528,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("I", 6, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -542,7 +542,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("J", 6, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -556,7 +556,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("K", 7, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -570,7 +570,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("L", 4, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -584,7 +584,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("M", 3, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -598,7 +598,7 @@ Public Class EditorAufgabenheft
             iAnzahlEinsMA = AuswahlAlleZufallFKSachgebiet("N", 4, iAnzMAMin, iAnzMAMax)
             iAnzVersuche += 1
         Loop
-        If iAnzVersuche = c_iAnzanhlVersuche Then
+        If iAnzahlEinsMA = -1 Then
             Return -1
         End If
         iAnzahlMA = iAnzahlMA + iAnzahlEinsMA
@@ -763,58 +763,62 @@ Public Class EditorAufgabenheft
                         Dim cbxLernziele As ComboBox = objControl
                         Dim notFoundFrage As Boolean = False
                         Dim iEscape As Int32 = 0
-                        Do While Not notFoundFrage Or bMAMaxPossible
-                            If iEscape > 7 Then Return -1
-                            iEscape += 1
-                            Dim bSuchfrage As Boolean = False
-                            Dim objDstLernziel As ILernziel = Nothing
-                            Do While Not bSuchfrage
-                                Dim randomIndexLernziel As Int32 = 1 + CInt(Rnd() * (cbxLernziele.Items.Count - 3))
-                                cbxLernziele.SelectedIndex = randomIndexLernziel
-                                objDstLernziel = cbxLernziele.SelectedItem
-                                If Not objListLernziele.Contains(objDstLernziel) Then
-                                    objListLernziele.Add(objDstLernziel)
-                                    bSuchfrage = True
-                                Else
-                                    iEscape += 1
-                                    If iEscape > 7 Then Return -1
+                        ' A Lernziel whose box holds no question, all of them locked, is drawn again.
+                        Do
+                            Do While Not notFoundFrage Or bMAMaxPossible
+                                If iEscape > 7 Then Return -1
+                                iEscape += 1
+                                bMAMaxPossible = False
+                                Dim bSuchfrage As Boolean = False
+                                Dim objDstLernziel As ILernziel = Nothing
+                                Do While Not bSuchfrage
+                                    Dim randomIndexLernziel As Int32 = 1 + CInt(Rnd() * (cbxLernziele.Items.Count - 3))
+                                    cbxLernziele.SelectedIndex = randomIndexLernziel
+                                    objDstLernziel = cbxLernziele.SelectedItem
+                                    If Not objListLernziele.Contains(objDstLernziel) Then
+                                        objListLernziele.Add(objDstLernziel)
+                                        bSuchfrage = True
+                                    Else
+                                        iEscape += 1
+                                        If iEscape > 7 Then Return -1
+                                    End If
+                                Loop
+                                Dim fNotFound As Boolean = True
+                                For Each objDstFrage As IFrage In objDstLernziel.Fragen
+                                    If Not objListFragen.Contains(objDstFrage) Then
+                                        fNotFound = False
+                                        Exit For
+                                    End If
+                                Next
+                                If Not fNotFound Then
+                                    notFoundFrage = True
                                 End If
                             Loop
-                            Dim fNotFound As Boolean = True
-                            For Each objDstFrage As IFrage In objDstLernziel.Fragen
-                                If Not objListFragen.Contains(objDstFrage) Then
-                                    fNotFound = False
-                                    Exit For
-                                End If
-                            Next
-                            If Not fNotFound Then
-                                notFoundFrage = True
-                            End If
-                        Loop
 
-                        Dim strPnlFragen As String = "pnlFragen_" & Mid(cbxLernziele.Name, InStr(cbxLernziele.Name, "_") + 1)
-                        Dim strCbxFragen As String = "cbxFragen_" & Mid(cbxLernziele.Name, InStr(cbxLernziele.Name, "_") + 1)
-                        Dim cbxFragen As ComboBox = DirectCast(DirectCast(pnlContent.Controls(strPnlFragen), Panel).Controls(strCbxFragen), ComboBox)
+                            Dim strPnlFragen As String = "pnlFragen_" & Mid(cbxLernziele.Name, InStr(cbxLernziele.Name, "_") + 1)
+                            Dim strCbxFragen As String = "cbxFragen_" & Mid(cbxLernziele.Name, InStr(cbxLernziele.Name, "_") + 1)
+                            Dim cbxFragen As ComboBox = DirectCast(DirectCast(pnlContent.Controls(strPnlFragen), Panel).Controls(strCbxFragen), ComboBox)
 
-                        '**************************************************** suche der Frage
-                        notFoundFrage = False
-                        Do While Not notFoundFrage
-                            If cbxFragen.Items.Count < 3 Then
-                                bMAMaxPossible = True
-                                Exit Do
-                            Else
-                                Dim randomIndexFrage As Int32 = 1 + CInt(Rnd() * (cbxFragen.Items.Count - 3))
-                                cbxFragen.SelectedIndex = randomIndexFrage
-                                Dim objFrage As IFrage = cbxFragen.SelectedItem
-                                If Not objListFragen.Contains(objFrage) Then
-                                    notFoundFrage = True
-                                    objListFragen.Add(objFrage)
-                                    If objFrage.Typ = "M" Then
-                                        iAnzahlMA = iAnzahlMA + 1
+                            '**************************************************** suche der Frage
+                            notFoundFrage = False
+                            Do While Not notFoundFrage
+                                If cbxFragen.Items.Count < 3 Then
+                                    bMAMaxPossible = True
+                                    Exit Do
+                                Else
+                                    Dim randomIndexFrage As Int32 = 1 + CInt(Rnd() * (cbxFragen.Items.Count - 3))
+                                    cbxFragen.SelectedIndex = randomIndexFrage
+                                    Dim objFrage As IFrage = cbxFragen.SelectedItem
+                                    If Not objListFragen.Contains(objFrage) Then
+                                        notFoundFrage = True
+                                        objListFragen.Add(objFrage)
+                                        If objFrage.Typ = "M" Then
+                                            iAnzahlMA = iAnzahlMA + 1
+                                        End If
                                     End If
                                 End If
-                            End If
-                        Loop
+                            Loop
+                        Loop While bMAMaxPossible
                     End If
                 Next
             End If

@@ -153,7 +153,7 @@ Public Class ListAntworten
     Public Function Add1(value As Object) As Integer Implements System.Collections.IList.Add
         Me.Add(CType(value, IAntwort))
         '  Return position in list
-        Return m_dict.Count
+        Return m_dict.Count - 1
     End Function
 
     Public Sub Clear1() Implements System.Collections.IList.Clear
@@ -186,6 +186,8 @@ Public Class ListAntworten
                 dic.Add(CType(oAntwort, SCCDataEntity).IntID, oAntwort)
             End If
         Next
+        ' Index Count appends, as IList.Insert allows.
+        If index = iCount + 1 Then dic.Add(CType(value, SCCDataEntity).IntID, value)
         m_dict = dic
     End Sub
 
@@ -203,7 +205,7 @@ Public Class ListAntworten
 
     Private Property Item1(index As Integer) As Object Implements System.Collections.IList.Item
         Get
-            Return Me.Item(index)
+            Return Me.ItemAt(index)
         End Get
         Set(value As Object)
         End Set
@@ -249,7 +251,7 @@ Public Class ListAntworten
         Dim iCount As Integer = -1
         For Each oAntwort As IAntwort In m_dict.Values
             iCount += 1
-            If oAntwort.GetType.GetProperty([property].Name).GetValue(oAntwort, Nothing).Equals(key) Then
+            If Object.Equals(oAntwort.GetType.GetProperty([property].Name).GetValue(oAntwort, Nothing), key) Then
                 Return iCount
             End If
         Next

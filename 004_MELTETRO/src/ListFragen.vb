@@ -171,7 +171,8 @@ Public Class ListFragen
 
     Public Function GetRandomizedOrder() As List(Of IFrage) Implements IListFragen.GetRandomizedOrder
         'again method is assumed to be called on prepared list, with ItemAt(index) beeing unique
-        Dim sRet As List(Of IFrage) = m_dict
+        ' A copy is shuffled, so the list keeps its own order.
+        Dim sRet As New List(Of IFrage)(m_dict)
         sRet.Sort(New Randomizer(Of IFrage))
         Return sRet
     End Function

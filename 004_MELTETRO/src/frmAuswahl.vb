@@ -88,9 +88,10 @@ Public Class frmAuswahl
         Dim objHeft As New Aufgabenheft(My.Application.Attendant.Führungskräfte, True)
         For Each objFrage As IFrage In objAuswahl
             objHeft.FragenSortiert.Add(objFrage)
+        Next
+        For Each objFrage As IFrage In objHeft.FragenSortiert.GetRandomizedOrder()
             objHeft.Fragen.Add(objFrage)
         Next
-        objHeft.Fragen.GetRandomizedOrder()
         objHeft.Ort = txtOrt.Text
         objHeft.Datum = txtDatum.Text
         objHeft.Pruefer = txtPruefer.Text

@@ -39,11 +39,11 @@ Public Class frmDruckenAufgabenheftLL3
             ' The reports run one after another, each disposing its LL object before the next
             ' starts. All three finish before their files are opened below.
             RepFragen.BerichtVorschau()
-            RepFragen.LL.Dispose()
+            RepFragen.LL?.Dispose()
             RepMultChoice.BerichtVorschau()
-            RepMultChoice.LL.Dispose()
+            RepMultChoice.LL?.Dispose()
             RepLösungsmatrix.BerichtVorschau()
-            RepLösungsmatrix.LL.Dispose()
+            RepLösungsmatrix.LL?.Dispose()
 
             Dim DateiFragen As New PreviewFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectoryReports & "\AufgabenheftFragen.ll", False)
             Dim DateiMultChoice As New PreviewFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectoryReports & "\AufgabenheftMultChoice.ll", False)

@@ -55,13 +55,13 @@ Public Class frmDruckenGesamtkatalog
             Return False
         End If
 
-        LL1.LL.Dispose()
+        LL1.LL?.Dispose()
 
         If Not LL2.BerichtVorschau() Then
             Return False
         End If
 
-        LL2.LL.Dispose()
+        LL2.LL?.Dispose()
 
         ' The folder path has no trailing separator, so DataDirectoryReports must begin with one.
         Dim PreviewFile1 As New evrilix.ListLabel18.PreviewFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + My.Settings.DataDirectoryReports + "\Gesamtkatalog.ll", False)

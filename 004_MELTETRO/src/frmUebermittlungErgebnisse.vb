@@ -72,13 +72,13 @@ Public Class frmUebermittlungErgebnisse
             ' lblError.
             If LiesAufgabenheftAusDB() = 0 Then
                 Dim strURL As String = My.Settings.strURLErgebnisUebermittlung & "?" & _
-                    "ahnr=" & System.Web.HttpUtility.UrlPathEncode(m_HeftNr.ToString) & "&" & _
-                    "ahguid=" & System.Web.HttpUtility.UrlPathEncode(m_HeftGUID) & "&" & _
-                    "ahtyp=" & System.Web.HttpUtility.UrlPathEncode(m_HeftTyp) & "&" & _
-                    "port=" & Replace(System.Web.HttpUtility.UrlPathEncode(m_PruefungsOrt), "#", "%23") & "&" & _
-                    "pdat=" & System.Web.HttpUtility.UrlPathEncode(m_PruefungsDatum) & "&" & _
-                    "ppruefer=" & System.Web.HttpUtility.UrlPathEncode(m_Pruefer) & "&" & _
-                    "fragen=" & System.Web.HttpUtility.UrlPathEncode(m_FragenSerialisiert)
+                    "ahnr=" & Uri.EscapeDataString(m_HeftNr.ToString) & "&" & _
+                    "ahguid=" & Uri.EscapeDataString(m_HeftGUID) & "&" & _
+                    "ahtyp=" & Uri.EscapeDataString(m_HeftTyp) & "&" & _
+                    "port=" & Replace(Uri.EscapeDataString(m_PruefungsOrt), "#", "%23") & "&" & _
+                    "pdat=" & Uri.EscapeDataString(m_PruefungsDatum) & "&" & _
+                    "ppruefer=" & Uri.EscapeDataString(m_Pruefer) & "&" & _
+                    "fragen=" & Uri.EscapeDataString(m_FragenSerialisiert)
                 ' The form is re-enabled in wbBrowser_Navigated once this URL has loaded.
                 wbBrowser.Navigate(strURL)
 
@@ -127,13 +127,13 @@ Public Class frmUebermittlungErgebnisse
 
             If LiesAufgabenheftAusDB() = 0 Then
                 Dim strURL As String = My.Settings.strURLErgebnisUebermittlung & "?" & _
-                    "ahnr=" & System.Web.HttpUtility.UrlPathEncode(m_HeftNr.ToString) & "&" & _
-                    "ahguid=" & System.Web.HttpUtility.UrlPathEncode(m_HeftGUID) & "&" & _
-                    "ahtyp=" & System.Web.HttpUtility.UrlPathEncode(m_HeftTyp) & "&" & _
-                    "port=" & Replace(System.Web.HttpUtility.UrlPathEncode(m_PruefungsOrt), "#", "%23") & "&" & _
-                    "pdat=" & System.Web.HttpUtility.UrlPathEncode(m_PruefungsDatum) & "&" & _
-                    "ppruefer=" & System.Web.HttpUtility.UrlPathEncode(m_Pruefer) & "&" & _
-                    "fragen=" & System.Web.HttpUtility.UrlPathEncode(m_FragenSerialisiert)
+                    "ahnr=" & Uri.EscapeDataString(m_HeftNr.ToString) & "&" & _
+                    "ahguid=" & Uri.EscapeDataString(m_HeftGUID) & "&" & _
+                    "ahtyp=" & Uri.EscapeDataString(m_HeftTyp) & "&" & _
+                    "port=" & Replace(Uri.EscapeDataString(m_PruefungsOrt), "#", "%23") & "&" & _
+                    "pdat=" & Uri.EscapeDataString(m_PruefungsDatum) & "&" & _
+                    "ppruefer=" & Uri.EscapeDataString(m_Pruefer) & "&" & _
+                    "fragen=" & Uri.EscapeDataString(m_FragenSerialisiert)
 
                 If Clipboard.ContainsText Then
                     Clipboard.SetText(Clipboard.GetText & vbCrLf & strURL)

@@ -1306,7 +1306,7 @@ Public Class repAufgabenheft
         rText.Y = MultChoiceHeader_yTop
         rText.Width = szText.Width
         rText.Height = szText.Height
-
+        g.DrawString(s, FontFrage, Brushes.Black, rText)
 
         MultChoiceHeader_yTop = rText.Bottom + cHorzAbstand
 

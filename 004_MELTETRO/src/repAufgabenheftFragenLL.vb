@@ -132,6 +132,7 @@ Public Class repAufgabenheftFragenLL
                 System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectoryReports)
 
         m_LL.Dispose()
+        m_LL = Nothing
 
     End Sub
     Public Sub BerichtVorschauDatei()
@@ -145,6 +146,7 @@ Public Class repAufgabenheftFragenLL
                 evrilix.ListLabel18.LlBoxType.None, "", False, _
                 System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectoryReports)
         m_LL.Dispose()
+        m_LL = Nothing
 
     End Sub
 
@@ -153,6 +155,7 @@ Public Class repAufgabenheftFragenLL
         Me.m_LL.Design(evrilix.ListLabel18.LlProject.List, m_PfadDateiReport)
 
         m_LL.Dispose()
+        m_LL = Nothing
     End Sub
 
     Private Sub InitInstance()

@@ -175,6 +175,7 @@ Public Class repAufgabenheftLL
                    Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectoryReports)
         ' The ListLabel instance is disposed after each print.
         m_LL.Dispose()
+        m_LL = Nothing
     End Sub
 
     Public Sub BerichtVorschauDatei()
@@ -191,6 +192,7 @@ Public Class repAufgabenheftLL
                    Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectoryReports)
 
         m_LL.Dispose()
+        m_LL = Nothing
 
     End Sub
 
@@ -199,6 +201,7 @@ Public Class repAufgabenheftLL
         Call InitReport()
         m_LL.Design(LlProject.List, m_PfadDateiReport)
         m_LL.Dispose()
+        m_LL = Nothing
 
     End Sub
 

@@ -180,6 +180,7 @@ Public Class repAufgabenheftLösungsmatrixLL
                 System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectoryReports)
 
         m_LL.Dispose()
+        m_LL = Nothing
 
     End Sub
     Public Sub BerichtVorschauDatei()
@@ -194,6 +195,7 @@ Public Class repAufgabenheftLösungsmatrixLL
                 evrilix.ListLabel18.LlBoxType.None, "", False, _
                 System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectoryReports)
         m_LL.Dispose()
+        m_LL = Nothing
 
     End Sub
 
@@ -202,6 +204,7 @@ Public Class repAufgabenheftLösungsmatrixLL
         Me.m_LL.Design(evrilix.ListLabel18.LlProject.List, m_PfadDateiReport)
 
         m_LL.Dispose()
+        m_LL = Nothing
     End Sub
 
 End Class

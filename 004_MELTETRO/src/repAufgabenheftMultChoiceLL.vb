@@ -222,6 +222,7 @@ Public Class repAufgabenheftMultChoiceLL
 
         ' Aufräumen
         m_LL.Dispose()
+        m_LL = Nothing
 
     End Sub
 
@@ -245,6 +246,7 @@ Public Class repAufgabenheftMultChoiceLL
 
         ' Aufräumen
         m_LL.Dispose()
+        m_LL = Nothing
 
     End Sub
 
@@ -258,6 +260,7 @@ Public Class repAufgabenheftMultChoiceLL
 
         ' Aufräumen
         m_LL.Dispose()
+        m_LL = Nothing
 
     End Sub
 #End Region

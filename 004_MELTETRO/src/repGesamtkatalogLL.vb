@@ -85,6 +85,7 @@ Public Class repGesamtkatalogLL
                        "Gesamtkatalog wird erstellt ...", False, Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectoryReports)
 
             m_LL.Dispose()
+            m_LL = Nothing
 
             Return True
 
@@ -106,6 +107,7 @@ Public Class repGesamtkatalogLL
                        "Gesamtkatalog wird erstellt ...", False, Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & My.Settings.DataDirectoryReports)
 
             m_LL.Dispose()
+            m_LL = Nothing
 
             Return True
 
@@ -125,6 +127,7 @@ Public Class repGesamtkatalogLL
             m_LL.Design(LlProject.List, m_PfadDateiReport)
 
             m_LL.Dispose()
+            m_LL = Nothing
 
             Return True
 

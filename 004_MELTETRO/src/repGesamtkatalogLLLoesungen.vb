@@ -332,6 +332,7 @@ Public Class repGesamtkatalogLLLoesungen
 
             ' Aufräumen
             m_LL.Dispose()
+            m_LL = Nothing
 
             ' Erfolgreich
             Return True
@@ -359,6 +360,7 @@ Public Class repGesamtkatalogLLLoesungen
 
             ' Aufräumen
             m_LL.Dispose()
+            m_LL = Nothing
 
             ' Erfolgreich
             Return True
@@ -386,6 +388,7 @@ Public Class repGesamtkatalogLLLoesungen
 
             ' Aufräumen
             m_LL.Dispose()
+            m_LL = Nothing
 
             ' Erfolgreich
             Return True

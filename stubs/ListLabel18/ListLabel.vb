@@ -148,12 +148,21 @@ Namespace evrilix.ListLabel18
 
         Public Event DrawTableField As EventHandler(Of DrawTableFieldEventArgs)
 
+        ''' <summary>As with the engine, a disposed instance prints and designs no more.</summary>
+        Private m_Disposed As Boolean
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            m_Disposed = True
+            MyBase.Dispose(disposing)
+        End Sub
+
         ''' <summary>
         ''' Writes the preview file into tempPath: named by ExportFile when one is set, else after the
         ''' layout file. The layout file must exist.
         ''' </summary>
         Public Sub Print(ByVal project As LlProject, ByVal projectFile As String, ByVal showFileSelect As Boolean, ByVal printMode As LlPrintMode,
                          ByVal boxType As LlBoxType, ByVal dialogTitle As String, ByVal showPrintOptions As Boolean, ByVal tempPath As String)
+            If m_Disposed Then Throw New ObjectDisposedException(NameOf(ListLabel))
             Dim strLayout As String = Pfad(projectFile)
             If Not File.Exists(strLayout) Then Throw New FileNotFoundException("Layout not found: " & strLayout, strLayout)
             Dim strDatei As String = Nothing
@@ -186,6 +195,7 @@ Namespace evrilix.ListLabel18
         End Sub
 
         Public Sub Design(ByVal project As LlProject, ByVal projectFile As String)
+            If m_Disposed Then Throw New ObjectDisposedException(NameOf(ListLabel))
         End Sub
 
         Friend Shared Function Pfad(ByVal strPfad As String) As String

@@ -72,6 +72,19 @@ Public Class BerichtTests
     End Sub
 
     <Fact>
+    Public Sub EachReport_CanBeShownAgainByTheSameInstance()
+        Dim objAttendant As Attendant = NeuerProgrammstart()
+        objAttendant.Connect()
+        objAttendant.Store.InitAppData()
+        Dim objHeft As New Aufgabenheft(True, True)
+        objHeft.Fragen.Add(Alle(Of IFrage)(Alle(Of ILernziel)(Alle(Of IThema)(NeueSachgebiete(objAttendant).ItemAt(0).Themen)(0).Lernziele)(0).Fragen)(0))
+        For Each objBericht As Object In {New repAufgabenheftFragenLL(objHeft), New repAufgabenheftMultChoiceLL(objHeft), New repAufgabenheftLösungsmatrixLL(objHeft), New repGesamtkatalogLL(True)}
+            objBericht.BerichtVorschau()
+            objBericht.BerichtVorschau()
+        Next
+    End Sub
+
+    <Fact>
     Public Sub PageBreakFunction_IsTrueOnlyForAQuestionThatDoesNotFit()
         Dim objAttendant As Attendant = NeuerAttendant()
         Dim objHeft As New Aufgabenheft(True, True)

@@ -10,7 +10,7 @@ Public Class FreigabeTests
     <Fact>
     Public Sub PassOnLink_CopiesTheEncodedLink_AndAppendsTheNext()
         NeuerProgrammstart()
-        Dim objHeft As New Aufgabenheft(True, True) With {.Ort = "Köln #2", .Datum = "14.12.2026", .Pruefer = "E. Muster"}
+        Dim objHeft As New Aufgabenheft(True, True) With {.Ort = "Köln #2 & Bonn", .Datum = "14.12.2026", .Pruefer = "E. Muster"}
         objHeft.Fragen.Add(New Frage With {.Kuerzel = "A01-M1"})
         objHeft.Fragen.Add(New Frage With {.Kuerzel = "B02-F1"})
         objHeft.SpeichernInDB()
@@ -18,7 +18,7 @@ Public Class FreigabeTests
         frm.txtPruefungNr.Text = objHeft.HeftNr.ToString
         Assert.Single(MitDialogen(Sub() frm.bntLinkWeitergeben.PerformClick()))
         Dim strLink As String = "http://scc.publisher.example/index.php?ahnr=" & objHeft.HeftNr & "&ahguid=" & objHeft.HeftGUID &
-            "&ahtyp=F&port=K%c3%b6ln%20%232&pdat=14.12.2026&ppruefer=E.%20Muster&fragen=A01-M1;B02-F1"
+            "&ahtyp=F&port=K%C3%B6ln%20%232%20%26%20Bonn&pdat=14.12.2026&ppruefer=E.%20Muster&fragen=A01-M1%3BB02-F1"
         Assert.Equal(strLink, Clipboard.GetText)
         MitDialogen(Sub() frm.bntLinkWeitergeben.PerformClick())
         Assert.Equal(strLink & vbCrLf & strLink, Clipboard.GetText)

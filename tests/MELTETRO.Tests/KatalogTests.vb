@@ -36,6 +36,18 @@ Public Class KatalogTests
     End Sub
 
     <Fact>
+    Public Sub ListAntworten_AsIList_ReadsAndInsertsByPosition()
+        Dim objFrage As IFrage = Alle(Of IFrage)(Alle(Of ILernziel)(Alle(Of IThema)(NeueSachgebiete(NeuerAttendant()).ItemAt(0).Themen)(0).Lernziele)(0).Fragen)(0)
+        Dim lstAntworten As IList = objFrage.AuswahlAntworten
+        Assert.Same(objFrage.AuswahlAntworten.ItemAt(1), lstAntworten(1))
+        Dim lstNeu As IList = New ListAntworten
+        lstNeu.Insert(0, lstAntworten(2))
+        lstNeu.Insert(0, lstAntworten(0))
+        lstNeu.Insert(2, lstAntworten(1))
+        Assert.Equal({"a", "c", "b"}, Alle(Of IAntwort)(lstNeu).Select(Function(a) a.Kuerzel))
+    End Sub
+
+    <Fact>
     Public Sub ListFragen_SerialisesKuerzel_AndRandomOrderKeepsTheQuestions()
         Dim objAttendant As Attendant = NeuerAttendant()
         Dim objFragen As New ListFragen
