@@ -212,25 +212,30 @@ Public Class TTFFileReader
             Throw New Exception("Font konnte nicht in der Registry gefunden werden.")
         End If
         m_objReader = New BinaryReaderBigEndian(File.Open(m_Filename, FileMode.Open, FileAccess.Read, FileShare.Read))
-        ' The arrays are cleared so that a second ReadFile does not keep widths or glyph ids from
-        ' the previous font.
-        ReDim m_breiteANSI(255)
-        ReDim m_mapANSIToGlyphId(255)
-        ' The directory must come first, because it sets the table indices that the steps below
-        ' test.
-        Me.LiesTableDirectory()
-        If m_idxNamingTable > -1 Then Me.LiesNamingTable()
-        If m_idxcmapTable > -1 Then
-            Me.LiescmapTable()
-            ' The glyph ids must be filled before the widths, which are looked up through them.
-            Me.LiesGlyphIdArray()
-        End If
-        If m_idxheadTable > -1 Then Me.LiesheadTable()
-        If m_idxmaxpTable > -1 Then Me.LiesmaxpTable()
-        ' The loca table needs head (offset format) and maxp (glyph count), so these two are read
-        ' before it.
-        If m_idxlocaTable > -1 Then Me.LieslocaTable()
-        If m_idxglyfTable > -1 Then Me.LiesZeichenBreiteANSI()
+        Try
+            ' The arrays are cleared so that a second ReadFile does not keep widths or glyph ids from
+            ' the previous font.
+            ReDim m_breiteANSI(255)
+            ReDim m_mapANSIToGlyphId(255)
+            ' The directory must come first, because it sets the table indices that the steps below
+            ' test.
+            Me.LiesTableDirectory()
+            If m_idxNamingTable > -1 Then Me.LiesNamingTable()
+            If m_idxcmapTable > -1 Then
+                Me.LiescmapTable()
+                ' The glyph ids must be filled before the widths, which are looked up through them.
+                Me.LiesGlyphIdArray()
+            End If
+            If m_idxheadTable > -1 Then Me.LiesheadTable()
+            If m_idxmaxpTable > -1 Then Me.LiesmaxpTable()
+            ' The loca table needs head (offset format) and maxp (glyph count), so these two are read
+            ' before it.
+            If m_idxlocaTable > -1 Then Me.LieslocaTable()
+            If m_idxglyfTable > -1 Then Me.LiesZeichenBreiteANSI()
+        Finally
+            ' The font file is closed once read, also when reading fails.
+            m_objReader.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -250,6 +255,7 @@ Public Class TTFFileReader
         End If
         ' Registry value names carry the suffix, so "Arial" is looked up as "Arial (TrueType)".
         objRet = objRegistry.GetValue(m_FontName & " (TrueType)")
+        objRegistry.Close()
         If Not objRet Is Nothing Then
             m_Filename = objRet.ToString
 
@@ -277,6 +283,7 @@ Public Class TTFFileReader
         objRegistry = Registry.CurrentUser.OpenSubKey( _
         "Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", False)
         objRet = objRegistry.GetValue("Fonts")
+        objRegistry.Close()
         If Not objRet Is Nothing Then
             Return objRet.ToString
         Else
@@ -462,7 +469,7 @@ Public Class TTFFileReader
     End Sub
 
     Private Sub LiescmapTable()
-        If Not m_objReader Is Nothing AndAlso m_idxNamingTable >= 0 Then
+        If Not m_objReader Is Nothing AndAlso m_idxcmapTable >= 0 Then
             m_cmapTable = New TTFcmapTable
             With m_TableDirectory
                 m_objReader.BaseStream.Seek(.entries(m_idxcmapTable).offset, SeekOrigin.Begin)
@@ -613,6 +620,12 @@ Public Class TTFFileReader
                 ' id. For example, glyf at 5000 and a loca entry of 240 give 5240. Both the glyph
                 ' map and the loca table must already be filled.
                 gp = CLng(m_TableDirectory.entries(m_idxglyfTable).offset) + m_locaTable.offsets(m_mapANSIToGlyphId(foo))
+                ' A glyph without an outline, such as the space, has a loca entry equal to the next
+                ' one and no header of its own, so no bounding box: its width stays 0.
+                If m_locaTable.offsets(m_mapANSIToGlyphId(foo)) = m_locaTable.offsets(m_mapANSIToGlyphId(foo) + 1) Then
+                    m_breiteANSI(foo) = 0
+                    Continue For
+                End If
                 m_objReader.BaseStream.Seek(gp, SeekOrigin.Begin)
                 gdef.numberOfContours = m_objReader.ReadInt16
                 gdef.xMin = m_objReader.ReadInt16
