@@ -78,6 +78,7 @@ Public Class ObjectStore
             obj.Store = Me
             jr_Sachgebiete.Add(obj)
         End While
+        rdr.Close()
         jr_Sachgebiete.IsLoaded = True
 
         Return True
@@ -103,6 +104,7 @@ Public Class ObjectStore
 
             jr_Themen.Add(obj)
         End While
+        rdr.Close()
         jr_Themen.IsLoaded = True
 
         Return True
@@ -127,6 +129,7 @@ Public Class ObjectStore
 
             jr_Lernziele.Add(obj)
         End While
+        rdr.Close()
         jr_Lernziele.IsLoaded = True
 
         Return True
@@ -155,6 +158,7 @@ Public Class ObjectStore
 
             jr_Fragen.Add(obj)
         End While
+        rdr.Close()
         jr_Fragen.IsLoaded = True
 
         Return True
@@ -179,6 +183,7 @@ Public Class ObjectStore
 
             jr_Antworten.Add(obj)
         End While
+        rdr.Close()
         jr_Antworten.IsLoaded = True
 
         Return True
@@ -327,6 +332,7 @@ Public Class ObjectStore
 
             objListe.Add(obj)
         End While
+        rdr.Close()
         objListe.IsLoaded = True
 
         m_t2 = My.Computer.Clock.TickCount()
@@ -441,6 +447,7 @@ Public Class ObjectStore
             objElement.IsLoaded = True
             objElement.Store = Me
         End If
+        rdr.Close()
 
         m_t2 = My.Computer.Clock.TickCount()
         m_Zeit += m_t2 - m_t1

@@ -239,6 +239,7 @@ Public Class repAufgabenheft
                 ' HasMorePages is always True above, so the answer sheet starts on its own page
                 ' even when the last question page is nearly empty. Exit Sub keeps the other
                 ' sections off this page.
+                redPen.Dispose()
                 Exit Sub
 
             ElseIf m_flgMultChoice Then
@@ -333,6 +334,7 @@ Public Class repAufgabenheft
                 ' Always True, so the solution matrix starts on a new page after the answer sheet.
                 e.HasMorePages = True
 
+                redPen.Dispose()
                 Exit Sub
 
             ElseIf m_flgLoesung Then
@@ -418,6 +420,7 @@ Public Class repAufgabenheft
                 e.HasMorePages = flgNewPage
 
             End If
+            redPen.Dispose()
 
 
         End If
@@ -1104,6 +1107,8 @@ Public Class repAufgabenheft
 
             g.DrawLine(pen, x, m_CurY, x + Breite, m_CurY)
         End If
+        FontAntwortDescription.Dispose()
+        pen.Dispose()
 
     End Sub
     Private Sub PrintPageFooterMultChoice(ByVal g As Graphics)

@@ -118,6 +118,8 @@ Public Class repAufgabenheftFragenLL
             sizeText = g.MeasureString(strText, fontAntwort, sizett)
             fMaxHoeheFrage = fMaxHoeheFrage + sizeText.Height + m_AbstandZeileAntwort
         Next
+        fontFrage.Dispose()
+        fontAntwort.Dispose()
 
         Return fMaxHoeheFrage
 
@@ -375,6 +377,7 @@ Public Class repAufgabenheftFragenLL
         Else
             e.ResultValue = False
         End If
+        g.Dispose()
     End Sub
 
 End Class

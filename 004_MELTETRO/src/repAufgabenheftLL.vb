@@ -154,6 +154,8 @@ Public Class repAufgabenheftLL
             sZString = g.MeasureString(strFrage, FontAntwort, sZBereich)
             Ret = Ret + sZString.Height + m_AbstandZeileAntwort
         Next
+        Schreibzeug.Dispose()
+        FontAntwort.Dispose()
 
         Return Ret
     End Function
@@ -396,6 +398,7 @@ Public Class repAufgabenheftLL
         FragenIndex = strSpaltenname - 1
         Frage = m_Aufgabenheft.Fragen(FragenIndex)
         h = BerechneHoeheFrage_mm(gX, Frage)
+        gX.Dispose()
 
         ' h is in mm, so it is scaled to thousandths. Example: h = 40.5 gives 40500, which is more
         ' than 30000, so a break follows.
@@ -442,6 +445,7 @@ Public Class repAufgabenheftLL
                 r.Y = e.ClipRectangle.Y + (e.ClipRectangle.Height - r.Height) \ 2
 
                 e.Graphics.DrawEllipse(Stift, r)
+                Stift.Dispose()
             End If
         End If
 
@@ -457,6 +461,7 @@ Public Class repAufgabenheftLL
                 r.X = e.ClipRectangle.X + (e.ClipRectangle.Width - r.Width) \ 2
                 r.Y = e.ClipRectangle.Y + (e.ClipRectangle.Height - r.Height) \ 2
                 e.Graphics.DrawRectangle(Stift, r)
+                Stift.Dispose()
             End If
         End If
     End Sub

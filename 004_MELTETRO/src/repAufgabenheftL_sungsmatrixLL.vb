@@ -147,6 +147,7 @@ Public Class repAufgabenheftLösungsmatrixLL
             rc.Y = e.ClipRectangle.Y + (e.ClipRectangle.Height - rc.Height) / 2 ' vertikal zentrieren
 
             e.Graphics.DrawEllipse(stift, rc)
+            stift.Dispose()
 
             ' Only the oval whose letter equals RichtigeAntwort is filled. Any value other than
             ' "a" to "d" leaves all four ovals empty.
@@ -169,6 +170,7 @@ Public Class repAufgabenheftLösungsmatrixLL
             rc.Y = e.ClipRectangle.Y + (e.ClipRectangle.Height - rc.Height) / 2 ' vertikal zentrieren
 
             e.Graphics.DrawRectangle(stift, rc)
+            stift.Dispose()
         End If
     End Sub
 

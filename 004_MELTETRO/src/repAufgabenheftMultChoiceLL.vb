@@ -188,6 +188,7 @@ Public Class repAufgabenheftMultChoiceLL
                 r.Y = e.ClipRectangle.Y + (e.ClipRectangle.Height - r.Height) \ 2
 
                 e.Graphics.DrawEllipse(pen, r)
+                pen.Dispose()
             End If
         End If
 
@@ -205,6 +206,7 @@ Public Class repAufgabenheftMultChoiceLL
             r.Y = e.ClipRectangle.Y + (e.ClipRectangle.Height - r.Height) \ 2
 
             e.Graphics.DrawRectangle(pen, r)
+            pen.Dispose()
 
         End If
 

@@ -482,6 +482,7 @@ Public Class repGesamtkatalogLL
         Else
             e.ResultValue = False
         End If
+        g.Dispose()
 
     End Sub
 
@@ -530,6 +531,8 @@ Public Class repGesamtkatalogLL
             BerechneHoeheFrage_mm += sizeF.Height + m_AbstandZeileAntwort
 
         Next
+        myFontFrage.Dispose()
+        myFontAntwort.Dispose()
 
     End Function
 

@@ -7,7 +7,7 @@
 ' so the report classes' own handlers run, and writes a cell a handler drew into as "( )", or "(X)"
 ' where the drawing covers its centre. PreviewFile appends such files, ListLabelPreviewControl shows
 ' their text. The DOM reads the layout file and answers with defaults (A4 printable area) plus the
-' tables and fields the layout names. Design shows nothing.
+' tables and fields the layout names. Design shows nothing. A disposed instance prints no more.
 Imports System.ComponentModel
 Imports System.IO
 Imports System.Text
