@@ -273,7 +273,7 @@ namespace evrilix.ListLabel.Export
                     _configs[job].ExportTraceListener.WriteLine(">>> SaveDocument");
 
                     // The cells get their property block when Save serializes them; the grid spans
-                    // appended below reach the file when JobClose disposes the document.
+                    // set below reach the file when JobClose disposes the document.
                     _configs[job].Document.Save();
                     // Sorting the distinct cell edges turns them into grid-column boundaries
                     // across all rows.
