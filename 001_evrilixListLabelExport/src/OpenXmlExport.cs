@@ -241,9 +241,9 @@ namespace evrilix.ListLabel.Export
                 }
                 else
                 {
-                    // An empty path of a known job is logged to that job; an unknown job has no
-                    // listener and only gets false.
-                    if ((String.IsNullOrEmpty(path) || job <= 0) && _configs.ContainsKey(job))
+                    // A known job lands here only with an empty path, which is logged to that job;
+                    // an unknown job has no listener and only gets false.
+                    if (_configs.ContainsKey(job))
                     {
                         _configs[job].ExportTraceListener.WriteLine("CreateDocument FAILED -> " + path + " Job -> " + job);
                     }

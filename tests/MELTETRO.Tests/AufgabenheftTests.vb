@@ -50,7 +50,7 @@ Public Class AufgabenheftTests
     Public Sub LoadedQuestions_ComeBackInOrder_FlagALockedOne_AndReturnToTheirRows()
         Dim objAttendant As Attendant = NeuerAttendant()
         Dim edt As EditorAufgabenheft = NeuerEditor(objAttendant)
-        Dim objLernziel As ILernziel = Alle(Of ILernziel)(Alle(Of IThema)(NeueSachgebiete(objAttendant).ItemAt(0).Themen)(0).Lernziele)(0)
+        Dim objLernziel As ILernziel = ErsteLernziele(NeueSachgebiete(objAttendant))(0)
         Dim objHeft As New Aufgabenheft(True, True)
         For Each objFrage As IFrage In Alle(Of IFrage)(objLernziel.Fragen)
             objHeft.Fragen.Add(objFrage)

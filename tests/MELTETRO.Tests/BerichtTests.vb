@@ -73,11 +73,9 @@ Public Class BerichtTests
 
     <Fact>
     Public Sub EachReport_CanBeShownAgainByTheSameInstance()
-        Dim objAttendant As Attendant = NeuerProgrammstart()
-        objAttendant.Connect()
-        objAttendant.Store.InitAppData()
+        Dim objAttendant As Attendant = NeuerAttendant()
         Dim objHeft As New Aufgabenheft(True, True)
-        objHeft.Fragen.Add(Alle(Of IFrage)(Alle(Of ILernziel)(Alle(Of IThema)(NeueSachgebiete(objAttendant).ItemAt(0).Themen)(0).Lernziele)(0).Fragen)(0))
+        objHeft.Fragen.Add(Alle(Of IFrage)(ErsteLernziele(NeueSachgebiete(objAttendant))(0).Fragen)(0))
         For Each objBericht As Object In {New repAufgabenheftFragenLL(objHeft), New repAufgabenheftMultChoiceLL(objHeft), New repAufgabenheftLösungsmatrixLL(objHeft), New repGesamtkatalogLL(True)}
             objBericht.BerichtVorschau()
             objBericht.BerichtVorschau()
@@ -88,7 +86,7 @@ Public Class BerichtTests
     Public Sub PageBreakFunction_IsTrueOnlyForAQuestionThatDoesNotFit()
         Dim objAttendant As Attendant = NeuerAttendant()
         Dim objHeft As New Aufgabenheft(True, True)
-        objHeft.Fragen.Add(Alle(Of IFrage)(Alle(Of ILernziel)(Alle(Of IThema)(NeueSachgebiete(objAttendant).ItemAt(0).Themen)(0).Lernziele)(0).Fragen)(0))
+        objHeft.Fragen.Add(Alle(Of IFrage)(ErsteLernziele(NeueSachgebiete(objAttendant))(0).Fragen)(0))
         Dim strBerichte As String = Path.GetDirectoryName(objAttendant.DBFile.Replace("\"c, "/"c)) & "/Berichte/"
         Dim strLayout As String = strBerichte & "Umbruch.lst"
         File.WriteAllText(strLayout, File.ReadAllText(strBerichte & "AufgabenheftFragen.lst") & "Seitenumbruch(Nr, 1000)" & vbLf & "Seitenumbruch(Nr, 1000000)" & vbLf)

@@ -40,7 +40,7 @@ Public Class EditorTests
     Public Sub RandomFillMA_RepeatsNoLernzielOrQuestion_AndAuswahlAufhebenClearsIt()
         Dim edt As EditorAufgabenheft = NeuerEditor()
         ' Rows that draw a Lernziel whose questions are all locked draw again.
-        For Each objLernziel As ILernziel In Alle(Of ILernziel)(Alle(Of IThema)(edt.Sachgebiete.ItemAt(0).Themen)(0).Lernziele).Take(3)
+        For Each objLernziel As ILernziel In ErsteLernziele(edt.Sachgebiete).Take(3)
             Alle(Of IFrage)(objLernziel.Fragen).ForEach(Sub(f) f.Gesperrt = True)
         Next
         Assert.NotEqual(-1, edt.AuswahlAlleZufallMA())

@@ -37,7 +37,7 @@ Public Class KatalogTests
 
     <Fact>
     Public Sub ListAntworten_AsIList_ReadsAndInsertsByPosition()
-        Dim objFrage As IFrage = Alle(Of IFrage)(Alle(Of ILernziel)(Alle(Of IThema)(NeueSachgebiete(NeuerAttendant()).ItemAt(0).Themen)(0).Lernziele)(0).Fragen)(0)
+        Dim objFrage As IFrage = Alle(Of IFrage)(ErsteLernziele(NeueSachgebiete(NeuerAttendant()))(0).Fragen)(0)
         Dim lstAntworten As IList = objFrage.AuswahlAntworten
         Assert.Same(objFrage.AuswahlAntworten.ItemAt(1), lstAntworten(1))
         Dim lstNeu As IList = New ListAntworten

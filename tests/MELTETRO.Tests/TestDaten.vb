@@ -100,6 +100,11 @@ Public Module TestDaten
         Return lst
     End Function
 
+    ''' <summary>The Lernziele of the catalogue's first topic, A1.</summary>
+    Public Function ErsteLernziele(ByVal objSachgebiete As IListSachgebiete) As List(Of ILernziel)
+        Return Alle(Of ILernziel)(Alle(Of IThema)(objSachgebiete.ItemAt(0).Themen)(0).Lernziele)
+    End Function
+
     ''' <summary>The Lernziel and question boxes of each row, in the editor's order.</summary>
     Public Function Zeilen(ByVal edt As EditorAufgabenheft) As List(Of Tuple(Of ComboBox, ComboBox))
         Return edt.getComboboxenLernziele.Zip(edt.getComboboxenFragen, Function(l, f) Tuple.Create(l, f)).ToList
