@@ -73,7 +73,9 @@ Public Class BerichtTests
 
     <Fact>
     Public Sub EachReport_CanBeShownAgainByTheSameInstance()
-        Dim objAttendant As Attendant = NeuerAttendant()
+        Dim objAttendant As Attendant = NeuerProgrammstart()
+        objAttendant.Connect()
+        objAttendant.Store.InitAppData()
         Dim objHeft As New Aufgabenheft(True, True)
         objHeft.Fragen.Add(Alle(Of IFrage)(ErsteLernziele(NeueSachgebiete(objAttendant))(0).Fragen)(0))
         For Each objBericht As Object In {New repAufgabenheftFragenLL(objHeft), New repAufgabenheftMultChoiceLL(objHeft), New repAufgabenheftLösungsmatrixLL(objHeft), New repGesamtkatalogLL(True)}
