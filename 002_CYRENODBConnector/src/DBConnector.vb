@@ -48,7 +48,7 @@ Public Class DBConnector
         Select Case m_Provider
             Case ProviderEnum.Jet
                 BuildConnectionStringAccess()
-            Case ProviderEnum.SQLSERVER
+            Case ProviderEnum.SQLServer
                 BuildConnectionStringSQLServer()
         End Select
     End Sub
@@ -96,9 +96,9 @@ Public Class DBConnector
         m_ConnectionString = m_ConnectionString & "Database=" & QuoteConnectionValue(m_DatabaseName) & ";"
         ' Any other Authentication value adds no credentials to the string.
         Select Case m_Authentication
-            Case AuthenticationEnum.WINDOWS
+            Case AuthenticationEnum.Windows
                 m_ConnectionString = m_ConnectionString & "Integrated Security=SSPI;"
-            Case AuthenticationEnum.SQLSERVER
+            Case AuthenticationEnum.SQLServer
                 m_ConnectionString = m_ConnectionString & "User ID=" & QuoteConnectionValue(m_Username) & ";"
                 m_ConnectionString = m_ConnectionString & "Password=" & QuoteConnectionValue(m_Password) & ";"
         End Select
@@ -181,7 +181,7 @@ Public Class DBConnector
                 ConnectAccess()
                 Connect = m_Connection
 
-            Case ProviderEnum.SQLSERVER
+            Case ProviderEnum.SQLServer
                 ConnectSQLServer()
                 Connect = m_Connection
 
@@ -289,7 +289,7 @@ Public Class DBConnector
         Select Case m_Provider
             Case ProviderEnum.Jet
                 Return ShowLoginDlgJet()
-            Case ProviderEnum.SQLSERVER
+            Case ProviderEnum.SQLServer
                 Return ShowLoginDlgSQLServer()
             ' The ODBC dialog only returns its result. It writes back no property.
             Case ProviderEnum.ODBC
@@ -510,7 +510,7 @@ Public Class DBConnector
                     If Not m_flgFilterFileSelectSet Then
                         m_FilterFileSelect = "Access|*.mdb;*.accdb|alle Dateien|*.*"
                     End If
-                Case ProviderEnum.SQLSERVER
+                Case ProviderEnum.SQLServer
                     If Not m_flgTitleLoginDialogSet Then
                         m_TitleLoginDialog = "Verbindung zu SQL Server"
                     End If
