@@ -33,13 +33,13 @@ Public Class DBConnectorTests
         Dim strFile As String = SqliteFile(Path.GetTempFileName())
         Dim objConnector As DBConnector = AccessConnector(strFile)
 
-        Dim cn2 As OleDb.OleDbConnection = objConnector.Connect()
+        Dim cn As OleDb.OleDbConnection = objConnector.Connect()
 
-        Assert.Same(objConnector.Connection, cn2)
-        Assert.Equal(ConnectionState.Open, cn2.State)
-        Dim cmd2 As New OleDb.OleDbCommand("SELECT Version FROM Info WHERE Name = ?", cn2)
-        cmd2.Parameters.AddWithValue("@Name", "Katalog")
-        Dim rdr As OleDb.OleDbDataReader = cmd2.ExecuteReader()
+        Assert.Same(objConnector.Connection, cn)
+        Assert.Equal(ConnectionState.Open, cn.State)
+        Dim cmd As New OleDb.OleDbCommand("SELECT Version FROM Info WHERE Name = ?", cn)
+        cmd.Parameters.AddWithValue("@Name", "Katalog")
+        Dim rdr As OleDb.OleDbDataReader = cmd.ExecuteReader()
         Assert.True(rdr.Read())
         Assert.Equal("2.0", rdr("Version"))
     End Sub
