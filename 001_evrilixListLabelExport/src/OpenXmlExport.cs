@@ -83,7 +83,7 @@ namespace evrilix.ListLabel.Export
             {
                 // The resolver is hooked when the counter reaches 1; JobClose sets _job back to 0
                 // once no job is left open, so the next JobOpen reaches 1 again and unhooks it first.
-                _job = Interlocked.Increment(ref _job);
+                Interlocked.Increment(ref _job);
 
                 if (_job == 1)
                 {
@@ -658,7 +658,7 @@ namespace evrilix.ListLabel.Export
                     }
 
                     // Text area ids start at 1 per job and count up; JobClose resets them to 0.
-                    _configs[job].TextAreaCount = Interlocked.Increment(ref _configs[job].TextAreaCount);
+                    Interlocked.Increment(ref _configs[job].TextAreaCount);
 
                     _configs[job].TextAreas.Add(_configs[job].TextAreaCount, textArea);
 
@@ -811,37 +811,31 @@ namespace evrilix.ListLabel.Export
 
                     _configs[job].ExportTraceListener.WriteLine("FloatingTableMode -> " + table.Properties.FloatingTableMode);
 
-                    _configs[job].TableCount = Interlocked.Increment(ref _configs[job].TableCount);
+                    Interlocked.Increment(ref _configs[job].TableCount);
 
                     _configs[job].ExportTraceListener.WriteLine("TableCount -> " + _configs[job].TableCount.ToString());
                     _configs[job].ExportTraceListener.WriteLine("LinkMode -> " + linkMode);
-
-                    long retVal = 0;
 
                     // A table starts a new OpenXmlTable unless both link mode and floating mode
                     // are set; a linked table reuses the id of the last started table, so the
                     // caller's later AddRow and AddCell calls go to that earlier table.
                     if (linkMode == 0 || floatingTableMode == 0)
                     {
-                        OpenXmlTable tab = new OpenXmlTable();
-                        table.Properties.Table = tab;
-                        retVal = _configs[job].TableCount;
-                        _configs[job].LastTableId = retVal;
+                        table.Properties.Table = new OpenXmlTable();
+                        tableId = _configs[job].TableCount;
+                        _configs[job].LastTableId = tableId;
                     }
                     else
                     {
                         table.Properties.LinkMode = true;
-                        retVal = _configs[job].LastTableId;
+                        tableId = _configs[job].LastTableId;
                     }
 
                     // Every table is stored under its own count even when linked, while the
                     // returned id may point to the earlier table.
                     _configs[job].Tables.Add(_configs[job].TableCount, table);
 
-                    // Return the id of the current table.
-                    tableId = retVal;
-
-                    _configs[job].ExportTraceListener.WriteLine("TableId -> " + retVal.ToString());
+                    _configs[job].ExportTraceListener.WriteLine("TableId -> " + tableId.ToString());
                     _configs[job].ExportTraceListener.WriteLine("<<< Table");
                 }
             }

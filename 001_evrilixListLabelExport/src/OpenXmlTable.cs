@@ -104,12 +104,12 @@ namespace evrilix.ListLabel.Export
 		/// <returns>A new OpenXmlRow instance</returns>		
 		public OpenXmlRow AddRow()
 		{
-			OpenXmlRow property = new OpenXmlRow();
-			_rows.Add(property);
+			OpenXmlRow row = new OpenXmlRow();
+			_rows.Add(row);
 			// Keeps CurrentRow equal to the number of rows added so far; the first AddRow call
 			// makes it 1.
-			_rowCount = System.Threading.Interlocked.Increment(ref _rowCount);
-			return property;
+			System.Threading.Interlocked.Increment(ref _rowCount);
+			return row;
 		}
 	}
 }
