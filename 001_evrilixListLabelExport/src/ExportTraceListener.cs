@@ -40,7 +40,7 @@ namespace evrilix.ListLabel.Export
             if (_listener == null)
             {
                 // Tick count in the name gives each export its own log file.
-                string path = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "OpenXmlExport_" + DateTime.Now.Ticks.ToString() + ".log");
+                string path = Path.Combine(Path.GetTempPath(), "OpenXmlExport_" + DateTime.Now.Ticks.ToString() + ".log");
                 _listener = new TextWriterTraceListener(path);
                 _start = DateTime.Now;
             }

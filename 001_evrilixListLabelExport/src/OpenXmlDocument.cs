@@ -47,14 +47,14 @@ namespace evrilix.ListLabel.Export
                 bool landscape = PageProperties.Orientation == 2;
                 section.Append(new PageSize()
                 {
-                    Width = (UInt32Value)(uint)UnitConverter.MillimeterToDxa(PageProperties.Width),
-                    Height = (UInt32Value)(uint)UnitConverter.MillimeterToDxa(PageProperties.Height),
+                    Width = (uint)UnitConverter.MillimeterToDxa(PageProperties.Width),
+                    Height = (uint)UnitConverter.MillimeterToDxa(PageProperties.Height),
                     Orient = landscape ? PageOrientationValues.Landscape : PageOrientationValues.Portrait
                 });
                 section.Append(new PageMargin()
                 {
-                    Left = (UInt32Value)(uint)UnitConverter.MillimeterToDxa(PageProperties.MarginLeft),
-                    Right = (UInt32Value)(uint)UnitConverter.MillimeterToDxa(PageProperties.MarginRight),
+                    Left = (uint)UnitConverter.MillimeterToDxa(PageProperties.MarginLeft),
+                    Right = (uint)UnitConverter.MillimeterToDxa(PageProperties.MarginRight),
                     Top = (int)UnitConverter.MillimeterToDxa(PageProperties.MarginTop),
                     Bottom = (int)UnitConverter.MillimeterToDxa(PageProperties.MarginBottom)
                 });

@@ -35,11 +35,11 @@ namespace evrilix.ListLabel.Export
             // A height of 0 writes no row properties, leaving the height to Word.
             if (this.RowHeight > 0)
             {
-                TableRowProperties _rowProperties = new TableRowProperties();
+                TableRowProperties rowProperties = new TableRowProperties();
                 TableRowHeight rowHeight = new TableRowHeight() { Val = UInt32Value.FromUInt32(RowHeight), HeightType = HeightRuleValues };
-                _rowProperties.Append(rowHeight);
+                rowProperties.Append(rowHeight);
                 // Calling Serialize twice would append a second property block.
-                _row.Append(_rowProperties);
+                _row.Append(rowProperties);
             }
 
             // Cells are written in the order they were added.
