@@ -1,6 +1,3 @@
-Imports MELTETRO.Interfaces
-Imports MELTETRO.Storage
-
 Public Class Randomizer(Of T)
     Implements IComparer(Of T)
 

@@ -1,5 +1,3 @@
-Imports CYRENO.DB.Connector.Classes
-
 ''' <summary>
 ''' A single question. Its answer choices load from the store on first read.
 ''' </summary>

@@ -1,5 +1,3 @@
-Imports CYRENO.DB.Connector.Classes
-
 ''' <summary>
 ''' A learning goal under a Thema. Its questions load from the store on first read.
 ''' </summary>

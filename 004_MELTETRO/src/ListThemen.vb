@@ -2,8 +2,6 @@ Option Strict Off
 Option Explicit On
 Option Compare Binary
 
-Imports MELTETRO.Interfaces
-
 Public Class ListThemen
     Inherits SCCDataEntity
     Implements IListThemen

@@ -1,7 +1,5 @@
 Imports CYRENO.DB.Connector.Interfaces
-Imports CYRENO.DB.Connector.Classes
 Imports OleDb
-Imports MELTETRO.JvTableEntities
 
 ''' <summary>
 ''' Read-only store for the exam catalogue. InitAppData fills five in-memory lists once. After that,

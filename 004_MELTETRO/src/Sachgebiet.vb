@@ -1,5 +1,3 @@
-Imports CYRENO.DB.Connector.Classes
-
 ''' <summary>
 ''' A subject area holding its topics and the number of exam questions it contributes. Its topics
 ''' load from the store on first read.

@@ -1,5 +1,3 @@
-Imports CYRENO.DB.Connector.Classes
-
 ''' <summary>
 ''' A topic within a Sachgebiet. Its learning goals load from the store on first read.
 ''' </summary>
