@@ -384,8 +384,8 @@ Public Class repAufgabenheftLL
     ''' of mm. Returns True when the question with its answers does not fit.
     ''' </summary>
     Private Sub Seitenumbruch_EvaluateFunction(ByVal sender As Object, ByVal e As EvaluateFunctionEventArgs) Handles Seitenumbruch.EvaluateFunction
-        Dim strSpaltenname As Integer = CType(e.Parameter1, Integer)
-        Dim fHoehe_mm As Integer = CType(e.Parameter2, Integer)
+        Dim idxAufgabe As Integer = CType(e.Parameter1, Integer)
+        Dim HoeheBlattEff As Integer = CType(e.Parameter2, Integer)
         Dim FragenIndex As Integer
         Dim Frage As IFrage
         Dim gX As Graphics
@@ -395,14 +395,14 @@ Public Class repAufgabenheftLL
         gX = Graphics.FromHwnd(IntPtr.Zero)
 
         ' Converts the 1-based number from the report to the 0-based list index.
-        FragenIndex = strSpaltenname - 1
+        FragenIndex = idxAufgabe - 1
         Frage = m_Aufgabenheft.Fragen(FragenIndex)
         h = BerechneHoeheFrage_mm(gX, Frage)
         gX.Dispose()
 
         ' h is in mm, so it is scaled to thousandths. Example: h = 40.5 gives 40500, which is more
         ' than 30000, so a break follows.
-        If h * 1000 > fHoehe_mm Then ' Seitenumbruch
+        If h * 1000 > HoeheBlattEff Then ' Seitenumbruch
             e.ResultValue = True
         Else
             e.ResultValue = False
@@ -418,11 +418,10 @@ Public Class repAufgabenheftLL
 
 
     Private Sub Trennlinie_EvaluateFunction(ByVal sender As Object, ByVal e As EvaluateFunctionEventArgs) Handles Trennlinie.EvaluateFunction
-        Dim strSpaltenname As Integer = CType(e.Parameter1, Integer)
-        Dim idx As Integer = strSpaltenname
+        Dim idxAufgabe As Integer = CType(e.Parameter1, Integer)
 
         ' A separator line follows every fifth row, e.g. at 5, 10 and 15.
-        If idx Mod 5 = 0 Then
+        If idxAufgabe Mod 5 = 0 Then
             e.ResultValue = True
         Else
             e.ResultValue = False
