@@ -153,7 +153,7 @@ Public Class repGesamtkatalogLL
             ' the question text, and parameter 3 is the height threshold.
             .MinimalParameters = 2
             .MaximumParameters = 3
-            .ResultType = CType(8, LlParamType)
+            .ResultType = LlParamType.Bool
         End With
 
         ' Parameter: -
@@ -162,7 +162,7 @@ Public Class repGesamtkatalogLL
             .GroupName = "Formatierung"
             .MinimalParameters = 0
             .MaximumParameters = 0
-            .ResultType = CType(4, LlParamType)
+            .ResultType = LlParamType.String
         End With
 
         ' Parameter: AktuellerAbschnitt
@@ -171,7 +171,7 @@ Public Class repGesamtkatalogLL
             .GroupName = "Formatierung"
             .MinimalParameters = 1
             .MaximumParameters = 1
-            .ResultType = CType(8, LlParamType)
+            .ResultType = LlParamType.Bool
         End With
 
     End Sub
