@@ -157,7 +157,7 @@ Public Class EditorAufgabenheft
                         Next
                     Next
                     cbx.Items.Add("Zufallswert")
-                    cbx.DropDownHeight = m_gScale * 400
+                    cbx.DropDownHeight = m_gScale * m_cDropDownHeight
                     AddHandler cbx.SelectedIndexChanged, AddressOf Me.cbxLernziel_SelectedIndexChanged
                     AddHandler cbx.GotFocus, AddressOf Me.cbxLernziel_GotFocus
                     objPanelLernziel.Controls.Add(cbx)
@@ -190,7 +190,7 @@ Public Class EditorAufgabenheft
                     cbx.Name = "cbxFragen_" & objSachgebiet.Kuerzel.ToString & "_" & Idx_Lernziel.ToString
                     objPanelFragen.Name = "pnlFragen_" & objSachgebiet.Kuerzel.ToString & "_" & Idx_Lernziel.ToString
 
-                    cbx.DropDownHeight = m_gScale * 400
+                    cbx.DropDownHeight = m_gScale * m_cDropDownHeight
                     AddHandler cbx.SelectedIndexChanged, AddressOf Me.cbxFragen_SelectedIndexChanged
                     AddHandler cbx.GotFocus, AddressOf Me.cbxFragen_GotFocus
 
@@ -300,7 +300,6 @@ Public Class EditorAufgabenheft
         Dim strPnlFragen As String = "pnlFragen_" & Mid(cbx.Name, InStr(cbx.Name, "_") + 1)
         Dim strCbxFragen As String = "cbxFragen_" & Mid(cbx.Name, InStr(cbx.Name, "_") + 1)
         Dim cbxFragen As ComboBox = DirectCast(DirectCast(pnlContent.Controls(strPnlFragen), Panel).Controls(strCbxFragen), ComboBox)
-        cbx = sender
         If TypeOf cbx.SelectedItem Is ILernziel Then
             RaiseEvent SelectedLernzielChanged(cbx.SelectedItem)
         Else
