@@ -283,12 +283,12 @@ Public Class ObjectStore
 
 #Region "LoadData SCC"
     Private Function LiesAntworten(objListe As IListAntworten, objParent As IFrage) As Boolean
-        Dim lstSusis = jr_Antworten.m_dict.Values.Where(Function(a) a.Frage.IntID = objParent.IntID).ToList
-        For Each Susi As IAntwort In lstSusis
+        Dim lstAntworten = jr_Antworten.m_dict.Values.Where(Function(a) a.Frage.IntID = objParent.IntID).ToList
+        For Each objAntwort As IAntwort In lstAntworten
             ' The child is pointed at the caller's parent instance, so later changes made through
             ' either side refer to the same object.
-            Susi.Frage = objParent
-            objListe.Add(Susi)
+            objAntwort.Frage = objParent
+            objListe.Add(objAntwort)
         Next
         objListe.IsLoaded = True
 
@@ -296,10 +296,10 @@ Public Class ObjectStore
     End Function
 
     Private Function LiesFragen(objListe As IListFragen, objParent As ILernziel) As Boolean
-        Dim lstSusis = jr_Fragen.m_dict.Where(Function(f) f.Lernziel.IntID = objParent.IntID).ToList
-        For Each Susi As IFrage In lstSusis
-            Susi.Lernziel = objParent
-            objListe.Add(Susi)
+        Dim lstFragen = jr_Fragen.m_dict.Where(Function(f) f.Lernziel.IntID = objParent.IntID).ToList
+        For Each objFrage As IFrage In lstFragen
+            objFrage.Lernziel = objParent
+            objListe.Add(objFrage)
         Next
         objListe.IsLoaded = True
 
@@ -342,10 +342,10 @@ Public Class ObjectStore
     End Function
 
     Private Function LiesLernziele(objListe As IListLernziele, objParent As IThema) As Boolean
-        Dim lstSusis = jr_Lernziele.m_dict.Values.Where(Function(l) l.Thema.IntID = objParent.IntID).ToList
-        For Each Susi As ILernziel In lstSusis
-            Susi.Thema = objParent
-            objListe.Add(Susi)
+        Dim lstLernziele = jr_Lernziele.m_dict.Values.Where(Function(l) l.Thema.IntID = objParent.IntID).ToList
+        For Each objLernziel As ILernziel In lstLernziele
+            objLernziel.Thema = objParent
+            objListe.Add(objLernziel)
         Next
         objListe.IsLoaded = True
 
@@ -365,10 +365,10 @@ Public Class ObjectStore
     End Function
 
     Private Function LiesThemen(objListe As IListThemen, objParent As ISachgebiet) As Boolean
-        Dim lstSusis = jr_Themen.m_dict.Values.Where(Function(t) t.Sachgebiet.IntID = objParent.IntID).ToList
-        For Each Susi As IThema In lstSusis
-            Susi.Sachgebiet = objParent
-            objListe.Add(Susi)
+        Dim lstThemen = jr_Themen.m_dict.Values.Where(Function(t) t.Sachgebiet.IntID = objParent.IntID).ToList
+        For Each objThema As IThema In lstThemen
+            objThema.Sachgebiet = objParent
+            objListe.Add(objThema)
         Next
         objListe.IsLoaded = True
 
@@ -406,27 +406,27 @@ Public Class ObjectStore
 
     Private Function LiesLernziel(IntId As Integer) As ILernziel
         ' The number must exist in the cache, otherwise the next line throws.
-        Dim Rumpelstilzchen As ILernziel = jr_Lernziele.m_dict.Values.Where(Function(l) l.IntID = IntId).FirstOrDefault
-        Rumpelstilzchen.IsLoaded = True
-        Rumpelstilzchen.Store = Me
+        Dim objLernziel As ILernziel = jr_Lernziele.m_dict.Values.Where(Function(l) l.IntID = IntId).FirstOrDefault
+        objLernziel.IsLoaded = True
+        objLernziel.Store = Me
 
-        Return Rumpelstilzchen
+        Return objLernziel
     End Function
 
     Private Function LiesThema(IntId As Integer) As IThema
-        Dim Rumpelstilzchen As IThema = jr_Themen.m_dict.Values.Where(Function(t) t.IntID = IntId).FirstOrDefault
-        Rumpelstilzchen.IsLoaded = True
-        Rumpelstilzchen.Store = Me
+        Dim objThema As IThema = jr_Themen.m_dict.Values.Where(Function(t) t.IntID = IntId).FirstOrDefault
+        objThema.IsLoaded = True
+        objThema.Store = Me
 
-        Return Rumpelstilzchen
+        Return objThema
     End Function
 
     Private Function LiesSachgebiet(IntId As Integer) As ISachgebiet
-        Dim Rumpelstilzchen As ISachgebiet = jr_Sachgebiete.m_dict.Values.Where(Function(s) s.IntID = IntId).FirstOrDefault
-        Rumpelstilzchen.IsLoaded = True
-        Rumpelstilzchen.Store = Me
+        Dim objSachgebiet As ISachgebiet = jr_Sachgebiete.m_dict.Values.Where(Function(s) s.IntID = IntId).FirstOrDefault
+        objSachgebiet.IsLoaded = True
+        objSachgebiet.Store = Me
 
-        Return Rumpelstilzchen
+        Return objSachgebiet
     End Function
 
     Private Function LiesDBVersionInfo(objElement As IDBVersionInfo, IntId As Integer) As Boolean
@@ -499,20 +499,20 @@ Public Class ObjectStore
     ''' "A1;B2;C3" gives three questions. Every element must match a cached short code, including an
     ''' empty one from a doubled or trailing ';'.
     ''' </summary>
-    Public Sub LiesFragenZuAufgabenheft(m_Aufgabenheft As Aufgabenheft, ByRef bHatGesperrteFragen As Boolean)
-        Dim lstFragen() = m_Aufgabenheft.ListeDerFragen.Split(";"c)
+    Public Sub LiesFragenZuAufgabenheft(objAufgabenheft As Aufgabenheft, ByRef bHatGesperrteFragen As Boolean)
+        Dim lstFragen() = objAufgabenheft.ListeDerFragen.Split(";"c)
         For Each strFrage As String In lstFragen
             Dim objFrage As IFrage = LiesFrageMitKuerzel(strFrage)
             ' This only ever sets the flag to True, so the caller must pass it in as False.
             If objFrage.Gesperrt Then bHatGesperrteFragen = True
-            m_Aufgabenheft.Fragen.Add(objFrage)
+            objAufgabenheft.Fragen.Add(objFrage)
         Next
 
-        Dim lstFragenSortiert() = m_Aufgabenheft.ListeDerFragenSortiert.Split(";"c)
+        Dim lstFragenSortiert() = objAufgabenheft.ListeDerFragenSortiert.Split(";"c)
         For Each strFrage As String In lstFragenSortiert
             ' FragenSortiert receives the cached question objects themselves.
             Dim objFrage As IFrage = LiesFrageMitKuerzel(strFrage)
-            m_Aufgabenheft.FragenSortiert.Add(objFrage)
+            objAufgabenheft.FragenSortiert.Add(objFrage)
         Next
     End Sub
     Public Function FrageSperren(objFrage As Frage) As Boolean
