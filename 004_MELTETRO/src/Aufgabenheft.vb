@@ -270,12 +270,12 @@ Public Class Aufgabenheft
         ' follow the placeholder order in this SQL, with @HeftNr last.
         command = New OleDb.OleDbCommand("UPDATE SCCAufgabenhefte SET Ort=@Ort, Datum=@Datum, Bearbeitungsstand=@Bearbeitungsstand, Titel=@Titel, Untertitel=@Untertitel, Seitentitel=@Seitentitel, ArbeitsblattTitel=@ArbeitsblattTitel, LoesungsmatrixTitel=@LoesungsmatrixTitel, Pruefer=@Pruefer, Fragen=@Fragen, FragenSortiert=@FragenSortiert WHERE HeftNr = @HeftNr", connection)
 
-        Dim modelParameter As OleDb.OleDbParameter
-        modelParameter = New OleDb.OleDbParameter("@Ort", OleDbType.VarChar, 255, "Ort")
+        Dim ortParameter As OleDb.OleDbParameter
+        ortParameter = New OleDb.OleDbParameter("@Ort", OleDbType.VarChar, 255, "Ort")
         ' Nothing is stored as an empty string, not as a database null. Text columns are sized
         ' 255.
-        modelParameter.Value = IIf(IsNothing(m_Ort), "", m_Ort)
-        command.Parameters.Add(modelParameter)
+        ortParameter.Value = IIf(IsNothing(m_Ort), "", m_Ort)
+        command.Parameters.Add(ortParameter)
 
         Dim datumParameter As OleDb.OleDbParameter
         datumParameter = New OleDb.OleDbParameter("@Datum", OleDbType.VarChar, 255, "Datum")
