@@ -48,32 +48,32 @@ Public Class frmDruckenGesamtkatalog
     End Sub
 
     Public Function ErstelleBericht() As Boolean
-        Dim LL1 As New repGesamtkatalogLL(m_flagFK)
-        Dim LL2 As New repGesamtkatalogLLLoesungen(m_flagFK)
+        Dim RepGesamtkatalog As New repGesamtkatalogLL(m_flagFK)
+        Dim RepLoesungen As New repGesamtkatalogLLLoesungen(m_flagFK)
 
-        If Not LL1.BerichtVorschau() Then
+        If Not RepGesamtkatalog.BerichtVorschau() Then
             Return False
         End If
 
-        LL1.LL?.Dispose()
+        RepGesamtkatalog.LL?.Dispose()
 
-        If Not LL2.BerichtVorschau() Then
+        If Not RepLoesungen.BerichtVorschau() Then
             Return False
         End If
 
-        LL2.LL?.Dispose()
+        RepLoesungen.LL?.Dispose()
 
         ' The folder path has no trailing separator, so DataDirectoryReports must begin with one.
-        Dim PreviewFile1 As New evrilix.ListLabel18.PreviewFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + My.Settings.DataDirectoryReports + "\Gesamtkatalog.ll", False)
-        Dim PreviewFile2 As New evrilix.ListLabel18.PreviewFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + My.Settings.DataDirectoryReports + "\GesamtkatalogLoesungen.ll", False)
+        Dim DateiGesamtkatalog As New evrilix.ListLabel18.PreviewFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + My.Settings.DataDirectoryReports + "\Gesamtkatalog.ll", False)
+        Dim DateiLoesungen As New evrilix.ListLabel18.PreviewFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + My.Settings.DataDirectoryReports + "\GesamtkatalogLoesungen.ll", False)
 
         ' The solutions pages are appended to the catalogue file, so the control shows the
         ' questions first, then the solutions.
-        PreviewFile1.Append(PreviewFile2)
+        DateiGesamtkatalog.Append(DateiLoesungen)
 
         ' Both files are closed before the control opens the combined catalogue file.
-        PreviewFile1.Dispose()
-        PreviewFile2.Dispose()
+        DateiGesamtkatalog.Dispose()
+        DateiLoesungen.Dispose()
 
         Me.ListLabelPreviewControl1.FileName = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + My.Settings.DataDirectoryReports + "\Gesamtkatalog.ll"
 
