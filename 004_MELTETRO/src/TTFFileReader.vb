@@ -522,7 +522,7 @@ Public Class TTFFileReader
         Dim idxSegment As Integer
         Dim tblSendMapping As TTFSegmentMappingToDeltaValues
         Dim segCount As UInt16
-        Dim foo As UInt16
+        Dim ansiCode As UInt16
         Dim pos As Long
         Dim idRangePos As Long
 
@@ -566,44 +566,44 @@ Public Class TTFFileReader
                     tblSendMapping.idRangeOffset(idxSegment) = m_objReader.ReadUInt16
                 Next
 
-                For foo = 0 To 255
+                For ansiCode = 0 To 255
                     idxSegment = 0
-                    ' This is a linear search for the first segment whose endCount reaches foo. It
+                    ' This is a linear search for the first segment whose endCount reaches ansiCode. It
                     ' relies on endCount being in ascending order and on the last segment ending
-                    ' at 0xFFFF, as format 4 requires. Without a segment reaching foo, the index
+                    ' at 0xFFFF, as format 4 requires. Without a segment reaching ansiCode, the index
                     ' runs past the array and throws.
-                    While tblSendMapping.endCount(idxSegment) < foo
+                    While tblSendMapping.endCount(idxSegment) < ansiCode
                         idxSegment += 1
                     End While
-                    If tblSendMapping.startCount(idxSegment) <= foo Then
+                    If tblSendMapping.startCount(idxSegment) <= ansiCode Then
                         If tblSendMapping.idRangeOffset(idxSegment) <> 0 Then
                             ' The idRangeOffset value counts bytes from its own slot in the
                             ' idRangeOffset array. So the address is pos + idxSegment*2 +
-                            ' idRangeOffset + (foo - start)*2. For example, pos 1000, segment 3,
-                            ' idRangeOffset 8, start 32 and foo 65 give 1000 + 6 + 8 + 66 = 1080.
+                            ' idRangeOffset + (ansiCode - start)*2. For example, pos 1000, segment 3,
+                            ' idRangeOffset 8, start 32 and ansiCode 65 give 1000 + 6 + 8 + 66 = 1080.
                             ' The subtraction is UInt16 and stays non-negative only because
-                            ' startCount <= foo was checked above.
-                            idRangePos = CLng((tblSendMapping.idRangeOffset(idxSegment) + ((foo - tblSendMapping.startCount(idxSegment)) * 2))) + pos + (idxSegment * 2)
+                            ' startCount <= ansiCode was checked above.
+                            idRangePos = CLng((tblSendMapping.idRangeOffset(idxSegment) + ((ansiCode - tblSendMapping.startCount(idxSegment)) * 2))) + pos + (idxSegment * 2)
                             m_objReader.BaseStream.Seek(idRangePos, SeekOrigin.Begin)
-                            m_mapANSIToGlyphId(foo) = m_objReader.ReadUInt16
-                            If m_mapANSIToGlyphId(foo) <> 0 Then
+                            m_mapANSIToGlyphId(ansiCode) = m_objReader.ReadUInt16
+                            If m_mapANSIToGlyphId(ansiCode) <> 0 Then
                                 ' A glyph id of 0 means the glyph is missing, and no delta is
                                 ' applied to it. Otherwise idDelta is added modulo 65536, so a
                                 ' stored 65530 acts as -6. For example, 10 + 65530 = 65540, which
                                 ' mod 65536 is 4. CLng keeps the sum from overflowing UInt16
                                 ' before the Mod.
-                                m_mapANSIToGlyphId(foo) = CType((CLng(m_mapANSIToGlyphId(foo)) + tblSendMapping.idDelta(idxSegment)) Mod 65536, UInt16)
+                                m_mapANSIToGlyphId(ansiCode) = CType((CLng(m_mapANSIToGlyphId(ansiCode)) + tblSendMapping.idDelta(idxSegment)) Mod 65536, UInt16)
                             End If
                         Else
                             ' With no idRangeOffset, the glyph id is the character code plus
                             ' idDelta, wrapped to 16 bits. For example, 65 + 65507 = 65572, which
                             ' mod 65536 is 36.
-                            m_mapANSIToGlyphId(foo) = CType((CLng(foo) + tblSendMapping.idDelta(idxSegment)) Mod 65536, UInt16)
+                            m_mapANSIToGlyphId(ansiCode) = CType((CLng(ansiCode) + tblSendMapping.idDelta(idxSegment)) Mod 65536, UInt16)
                         End If
                     Else
                         ' Codes that fall between segments map to glyph 0, the missing glyph. Its
                         ' outline then supplies the width.
-                        m_mapANSIToGlyphId(foo) = 0
+                        m_mapANSIToGlyphId(ansiCode) = 0
                     End If
                 Next
             End If
@@ -615,15 +615,15 @@ Public Class TTFFileReader
             Dim gp As Long
             Dim gdef As TTFGlyphData
             ' Hier werden die Breiten der einzelnen Zeichen geholt.
-            For foo = 0 To 255
+            For ansiCode = 0 To 255
                 ' A glyph's data starts at the glyf table offset plus the loca entry for its glyph
                 ' id. For example, glyf at 5000 and a loca entry of 240 give 5240. Both the glyph
                 ' map and the loca table must already be filled.
-                gp = CLng(m_TableDirectory.entries(m_idxglyfTable).offset) + m_locaTable.offsets(m_mapANSIToGlyphId(foo))
+                gp = CLng(m_TableDirectory.entries(m_idxglyfTable).offset) + m_locaTable.offsets(m_mapANSIToGlyphId(ansiCode))
                 ' A glyph without an outline, such as the space, has a loca entry equal to the next
                 ' one and no header of its own, so no bounding box: its width stays 0.
-                If m_locaTable.offsets(m_mapANSIToGlyphId(foo)) = m_locaTable.offsets(m_mapANSIToGlyphId(foo) + 1) Then
-                    m_breiteANSI(foo) = 0
+                If m_locaTable.offsets(m_mapANSIToGlyphId(ansiCode)) = m_locaTable.offsets(m_mapANSIToGlyphId(ansiCode) + 1) Then
+                    m_breiteANSI(ansiCode) = 0
                     Continue For
                 End If
                 m_objReader.BaseStream.Seek(gp, SeekOrigin.Begin)
@@ -635,7 +635,7 @@ Public Class TTFFileReader
                 ' The width is the extent of the glyph's bounding box in font units (see
                 ' unitsPerEm), not its advance width. For example, xMin 50 and xMax 1200 give
                 ' 1150.
-                m_breiteANSI(foo) = CType(gdef.xMax - gdef.xMin, UInt16)
+                m_breiteANSI(ansiCode) = CType(gdef.xMax - gdef.xMin, UInt16)
             Next
         End If
     End Sub
