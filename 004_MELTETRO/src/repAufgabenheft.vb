@@ -1016,7 +1016,7 @@ Public Class repAufgabenheft
         Dim FontAntwortDescription As Font
         Dim s As String
         Dim r As RectangleF
-        Dim BleibtRichtig As Integer
+        Dim idxKreis As Integer
         Dim pen As Pen
 
 
@@ -1075,7 +1075,7 @@ Public Class repAufgabenheft
         g.DrawEllipse(pen, r)
 
         ' Three more circles, for b, c and d.
-        For BleibtRichtig = 1 To 3
+        For idxKreis = 1 To 3
             r.Offset(m_cDurchmesserAntwort_mm + m_cHorzAbstAntworten_mm, 0)
             g.DrawEllipse(pen, r)
         Next

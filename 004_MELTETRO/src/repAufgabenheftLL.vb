@@ -107,7 +107,7 @@ Public Class repAufgabenheftLL
     ''' </summary>
     Private Function BerechneHoeheFrage_mm(ByVal g As Graphics, _
                                            ByVal objFrage As IFrage) As Single
-        Dim Schreibzeug As Font
+        Dim FontFrage As Font
         Dim FontAntwort As Font
         Dim strFrage As String
         Dim sZString As SizeF
@@ -124,7 +124,7 @@ Public Class repAufgabenheftLL
             fstlAttr = FontStyle.Regular
         End If
 
-        Schreibzeug = New Font(m_FontNameFrage, m_FontSizeFrage, fstlAttr)
+        FontFrage = New Font(m_FontNameFrage, m_FontSizeFrage, fstlAttr)
 
         If m_FontBoldAntwort = True Then
             fstlAttr = FontStyle.Bold
@@ -141,7 +141,7 @@ Public Class repAufgabenheftLL
 
         strFrage = objFrage.Text.ToString()
 
-        sZString = g.MeasureString(strFrage, Schreibzeug, sZBereich)
+        sZString = g.MeasureString(strFrage, FontFrage, sZBereich)
 
         Ret = sZString.Height + m_AbstandZeileFrage
 
@@ -154,7 +154,7 @@ Public Class repAufgabenheftLL
             sZString = g.MeasureString(strFrage, FontAntwort, sZBereich)
             Ret = Ret + sZString.Height + m_AbstandZeileAntwort
         Next
-        Schreibzeug.Dispose()
+        FontFrage.Dispose()
         FontAntwort.Dispose()
 
         Return Ret
