@@ -154,7 +154,7 @@ Public Class repAufgabenheft
             Dim multi_column As Integer
 
             ' generiere Stift zum Schwärzen
-            Dim redPen As New Pen(Color.Black, CSng(m_cBreiteLinieKasten_mm))
+            Dim redPen As New Pen(Color.Black, m_cBreiteLinieKasten_mm)
 
             ' Counts every page, including answer-sheet and solution pages; only the question page
             ' header shows it.

@@ -247,8 +247,8 @@ Public Class repGesamtkatalogLLLoesungen
             m_AbstandZeileFrage += CSng(CType(myProjectKopfSubItemTable.Lines.Data(0), Dom.TableLineBase).ReservedSpace.Bottom)
 
             ' Wichtig: Der Abstand oberen und unteren Rahmen der Tabellenzeile AuswahlAntworten muss für die Seitenumbruchermittlung berücksichtigt werden!
-            m_AbstandZeileAntwort += CSng(CType(myProjectKopfSubItemTable, Dom.SubItemTable).DefaultFrame.Top.Space)
-            m_AbstandZeileAntwort += CSng(CType(myProjectKopfSubItemTable, Dom.SubItemTable).DefaultFrame.Bottom.Space)
+            m_AbstandZeileAntwort += CSng(myProjectKopfSubItemTable.DefaultFrame.Top.Space)
+            m_AbstandZeileAntwort += CSng(myProjectKopfSubItemTable.DefaultFrame.Bottom.Space)
 
             ' Umrechnung der Abstände auf mm
             m_AbstandZeileFrage /= 1000
@@ -274,8 +274,8 @@ Public Class repGesamtkatalogLLLoesungen
             m_AbstandZeileAntwort = CSng(CType(myProjectItemTable.Lines.Data(0), Dom.TableLineBase).ReservedSpace.Top)
             m_AbstandZeileAntwort += CSng(CType(myProjectItemTable.Lines.Data(0), Dom.TableLineBase).ReservedSpace.Bottom)
 
-            m_AbstandZeileAntwort += CSng(CType(myProjectItemTable, Dom.SubItemTable).DefaultFrame.Top.Space)
-            m_AbstandZeileAntwort += CSng(CType(myProjectItemTable, Dom.SubItemTable).DefaultFrame.Bottom.Space)
+            m_AbstandZeileAntwort += CSng(myProjectItemTable.DefaultFrame.Top.Space)
+            m_AbstandZeileAntwort += CSng(myProjectItemTable.DefaultFrame.Bottom.Space)
 
             ' Umrechnung der Abstände auf mm
             m_AbstandZeileAntwort /= 1000
