@@ -9,7 +9,7 @@ Public Class ListFragen
 
 #Region "Fields"
 
-    Public m_dict As New List(Of IFrage)
+    Public m_list As New List(Of IFrage)
 
 #End Region
 
@@ -20,14 +20,14 @@ Public Class ListFragen
     '''
     ''' <param name="Element"></param>
     Public Sub Add(ByVal Element As IFrage) Implements IListFragen.Add
-        m_dict.Add(Element)
+        m_list.Add(Element)
     End Sub
 
     '''
     ''' Clears the list
     '''
     Public Sub Clear() Implements IListFragen.Clear
-        m_dict.Clear()
+        m_list.Clear()
     End Sub
 
     '''
@@ -36,7 +36,7 @@ Public Class ListFragen
     ''' <param name="Element">The Frage to check for</param>
     ''' <Returns>Instance Boolean</Returns>
     Public Function Contains(ByVal Element As IFrage) As Boolean Implements IListFragen.Contains
-        Return m_dict.Contains(Element)
+        Return m_list.Contains(Element)
     End Function
 
     '''
@@ -44,7 +44,7 @@ Public Class ListFragen
     '''
     ReadOnly Property Count() As Integer Implements IListFragen.Count
         Get
-            Return m_dict.Count
+            Return m_list.Count
         End Get
     End Property
 
@@ -52,7 +52,7 @@ Public Class ListFragen
     ''' Implementation of IEnumerable, enabling for each loop
     '''
     Function GetEnumerator() As IEnumerator Implements IListFragen.GetEnumerator
-        Return New ListFragenEnum(m_dict)
+        Return New ListFragenEnum(m_list)
     End Function
 
     '''
@@ -61,7 +61,7 @@ Public Class ListFragen
     ''' <param name="Index">The index</param>
     Default ReadOnly Property Item(ByVal Index As Integer) As IFrage Implements IListFragen.Item
         Get
-            Return m_dict(Index)
+            Return m_list(Index)
         End Get
     End Property
 
@@ -70,7 +70,7 @@ Public Class ListFragen
     '''
     ''' <param name="Element">The Frage to be removed</param>
     Public Sub Remove(ByVal Element As IFrage) Implements IListFragen.Remove
-        m_dict.Remove(Element)
+        m_list.Remove(Element)
     End Sub
 
 #End Region
@@ -132,7 +132,7 @@ Public Class ListFragen
 #Region "retrieving by subkeys"
 
     Public Function jr_GetFrageByFrageNr(ByVal FrageNr As Integer) As IFrage Implements IListFragen.jr_GetFrageByFrageNr
-        Return m_dict.Where(Function(r) CType(r, SCCDataEntity).IntID = FrageNr).FirstOrDefault
+        Return m_list.Where(Function(r) CType(r, SCCDataEntity).IntID = FrageNr).FirstOrDefault
     End Function
 
     Public Sub New()
@@ -148,7 +148,7 @@ Public Class ListFragen
 
     Public Function GetList() As System.Collections.IList Implements System.ComponentModel.IListSource.GetList
         Dim blret As New System.ComponentModel.BindingList(Of Frage)
-        For Each oFrage As Frage In m_dict
+        For Each oFrage As Frage In m_list
             blret.Add(oFrage)
         Next
 
@@ -158,7 +158,7 @@ Public Class ListFragen
 
     Public Function GetSerialised() As String Implements IListFragen.GetSerialised
         Dim sRet As String = ""
-        For Each oFrage As IFrage In m_dict
+        For Each oFrage As IFrage In m_list
             sRet += oFrage.Kuerzel & ";"
         Next
         If sRet.Length > 0 Then
@@ -170,9 +170,9 @@ Public Class ListFragen
     Public Function GetRandomizedOrder() As List(Of IFrage) Implements IListFragen.GetRandomizedOrder
         'again method is assumed to be called on prepared list, with ItemAt(index) beeing unique
         ' A copy is shuffled, so the list keeps its own order.
-        Dim sRet As New List(Of IFrage)(m_dict)
-        sRet.Sort(New Randomizer(Of IFrage))
-        Return sRet
+        Dim lstFragen As New List(Of IFrage)(m_list)
+        lstFragen.Sort(New Randomizer(Of IFrage))
+        Return lstFragen
     End Function
 
 #End Region

@@ -296,7 +296,7 @@ Public Class ObjectStore
     End Function
 
     Private Function LiesFragen(objListe As IListFragen, objParent As ILernziel) As Boolean
-        Dim lstFragen = jr_Fragen.m_dict.Where(Function(f) f.Lernziel.IntID = objParent.IntID).ToList
+        Dim lstFragen = jr_Fragen.m_list.Where(Function(f) f.Lernziel.IntID = objParent.IntID).ToList
         For Each objFrage As IFrage In lstFragen
             objFrage.Lernziel = objParent
             objListe.Add(objFrage)
@@ -387,7 +387,7 @@ Public Class ObjectStore
     Private Function LiesFrage(IntId As Integer) As IFrage
         ' Precondition: the number must exist in the cache. FirstOrDefault returns Nothing
         ' otherwise, and the next line would then throw.
-        Dim Frage As IFrage = jr_Fragen.m_dict.Where(Function(f) f.IntID = IntId).FirstOrDefault
+        Dim Frage As IFrage = jr_Fragen.m_list.Where(Function(f) f.IntID = IntId).FirstOrDefault
         Frage.IsLoaded = True
         Frage.Store = Me
 
@@ -397,7 +397,7 @@ Public Class ObjectStore
     Private Function LiesFrageMitKuerzel(StrFragekurz As String) As IFrage
         ' Precondition: the short code must exist in the cache. If several questions share it, the
         ' first one found is used.
-        Dim Frage As IFrage = jr_Fragen.m_dict.Where(Function(f) f.Kuerzel = StrFragekurz).FirstOrDefault
+        Dim Frage As IFrage = jr_Fragen.m_list.Where(Function(f) f.Kuerzel = StrFragekurz).FirstOrDefault
         Frage.IsLoaded = True
         Frage.Store = Me
 
