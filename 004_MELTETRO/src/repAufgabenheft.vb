@@ -154,7 +154,7 @@ Public Class repAufgabenheft
             Dim multi_column As Integer
 
             ' generiere Stift zum Schwärzen
-            Dim redPen As New Pen(Color.Black, m_cBreiteLinieKasten_mm)
+            Dim Stift As New Pen(Color.Black, m_cBreiteLinieKasten_mm)
 
             ' Counts every page, including answer-sheet and solution pages; only the question page
             ' header shows it.
@@ -239,7 +239,7 @@ Public Class repAufgabenheft
                 ' HasMorePages is always True above, so the answer sheet starts on its own page
                 ' even when the last question page is nearly empty. Exit Sub keeps the other
                 ' sections off this page.
-                redPen.Dispose()
+                Stift.Dispose()
                 Exit Sub
 
             ElseIf m_flgMultChoice Then
@@ -253,7 +253,7 @@ Public Class repAufgabenheft
                 multi_column = 1
 
                 ' Mittelfaden zeichnen
-                e.Graphics.DrawLine(redPen, x_Mitte, m_CurY, x_Mitte, y + cVertAbstand)
+                e.Graphics.DrawLine(Stift, x_Mitte, m_CurY, x_Mitte, y + cVertAbstand)
                 m_CurY = m_CurY + cVertAbstand
 
                 ' The second column restarts at this height, so both columns line up under their
@@ -297,7 +297,7 @@ Public Class repAufgabenheft
 
                             ' Abschlusslinie zeichnen
                             If m_idxDS < m_Aufgabenheft.Fragen.Count - 1 Then
-                                e.Graphics.DrawLine(redPen, m_DruckbereichSeite_mm.Left, y, m_DruckbereichSeite_mm.Right, y)
+                                e.Graphics.DrawLine(Stift, m_DruckbereichSeite_mm.Left, y, m_DruckbereichSeite_mm.Right, y)
                             End If
 
                         End If
@@ -334,7 +334,7 @@ Public Class repAufgabenheft
                 ' Always True, so the solution matrix starts on a new page after the answer sheet.
                 e.HasMorePages = True
 
-                redPen.Dispose()
+                Stift.Dispose()
                 Exit Sub
 
             ElseIf m_flgLoesung Then
@@ -345,7 +345,7 @@ Public Class repAufgabenheft
                 multi_column = 1
 
                 ' Mittelfaden zeichnen
-                e.Graphics.DrawLine(redPen, x_Mitte, m_CurY, x_Mitte, y + cVertAbstand)
+                e.Graphics.DrawLine(Stift, x_Mitte, m_CurY, x_Mitte, y + cVertAbstand)
                 m_CurY = m_CurY + cVertAbstand
 
                 Dim y_one As Single = m_CurY
@@ -382,7 +382,7 @@ Public Class repAufgabenheft
 
                             ' Abschlusslinie zeichnen
                             If m_idxDS < m_Aufgabenheft.Fragen.Count - 1 Then
-                                e.Graphics.DrawLine(redPen, m_DruckbereichSeite_mm.Left, y, m_DruckbereichSeite_mm.Right, y)
+                                e.Graphics.DrawLine(Stift, m_DruckbereichSeite_mm.Left, y, m_DruckbereichSeite_mm.Right, y)
                             End If
 
                         End If
@@ -420,7 +420,7 @@ Public Class repAufgabenheft
                 e.HasMorePages = flgNewPage
 
             End If
-            redPen.Dispose()
+            Stift.Dispose()
 
 
         End If
@@ -471,7 +471,7 @@ Public Class repAufgabenheft
         g.PageUnit = GraphicsUnit.Millimeter
 
         ' Generiere einen Stift zum Schwärzen
-        Dim redPen As New Pen(Color.Black, m_cBreiteLinieKasten_mm)
+        Dim Stift As New Pen(Color.Black, m_cBreiteLinieKasten_mm)
 
         ' Erst mal den Bereich einzeichnen und anstreichen
         rHeader.X = m_DruckbereichSeite_mm.X
@@ -482,7 +482,7 @@ Public Class repAufgabenheft
         ' Anpassung der Kopfbereichbegrenzung
         m_CurY = rHeader.Bottom
 
-        g.DrawRectangle(redPen, rHeader.X, rHeader.Y, rHeader.Width, rHeader.Height)
+        g.DrawRectangle(Stift, rHeader.X, rHeader.Y, rHeader.Width, rHeader.Height)
         g.FillRectangle(System.Drawing.Brushes.Cornsilk, rHeader)
 
 
@@ -542,7 +542,7 @@ Public Class repAufgabenheft
         Dim rText As RectangleF
         Dim MarginX, MarginY As Single
         Dim f As Font
-        Dim RedPen As Pen
+        Dim Stift As Pen
         Dim szText As SizeF
         Dim TextFormat As StringFormat
         Dim s As String
@@ -565,7 +565,7 @@ Public Class repAufgabenheft
         ' Two text lines plus a 1 mm margin above and below.
         HeaderHoehe = 2 * (szText.Height) + (2 * MarginY)
 
-        RedPen = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
+        Stift = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
 
         ' Koordinaten für das Rechteck und den Text
         rHeader.X = m_DruckbereichSeite_mm.X
@@ -576,7 +576,7 @@ Public Class repAufgabenheft
         m_CurY = rHeader.Bottom
 
         'Rahmen um den Kopfbereich
-        g.DrawRectangle(RedPen, rHeader.X, rHeader.Y, rHeader.Width, rHeader.Height)
+        g.DrawRectangle(Stift, rHeader.X, rHeader.Y, rHeader.Width, rHeader.Height)
 
         ' Innerhalb des Rechtecks zuerst links oben den Titel und darunter den Stand
         rText.X = rHeader.X + MarginX
@@ -628,7 +628,7 @@ Public Class repAufgabenheft
         Dim cMargin_mm As Single = 1
 
         Dim WidthKopfbereichKarton_mm, HeaderHoehe_mm As Single
-        Dim RedPen As Pen
+        Dim Stift As Pen
         Dim rHeader, rText As RectangleF
         Dim s As String
         Dim szText As SizeF
@@ -724,8 +724,8 @@ Public Class repAufgabenheft
         '
         ' Die Koordinaten des Kopfbereichs stehen jetzt.
         '
-        RedPen = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
-        g.DrawRectangle(RedPen, rHeader.X, rHeader.Y, rHeader.Width, rHeader.Height)
+        Stift = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
+        g.DrawRectangle(Stift, rHeader.X, rHeader.Y, rHeader.Width, rHeader.Height)
 
         m_CurY = rHeader.Bottom
 
@@ -738,7 +738,7 @@ Public Class repAufgabenheft
         Dim FontFrage, FontMultChoice As Font
         Dim rColumn, rFrage As RectangleF
         Dim WidthMultipleChoice_mm As Single
-        Dim RedPen As Pen
+        Dim Stift As Pen
         Dim EinzugFrage, EinzugText As Single
         Dim s As String
         Dim szText As SizeF
@@ -840,13 +840,13 @@ Public Class repAufgabenheft
         '
         ' Rahmen um die Frage ziehen (Dicke cBreiteLinieKasten_mm (mm))
         '
-        RedPen = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
+        Stift = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
         rColumn.X = m_DruckbereichSeite_mm.X
         rColumn.Y = HeightNeeded
         rColumn.Height = Height
         rColumn.Width = WidthMultipleChoice_mm
 
-        g.DrawRectangle(RedPen, rColumn.X, rColumn.Y, rColumn.Width, rColumn.Height)
+        g.DrawRectangle(Stift, rColumn.X, rColumn.Y, rColumn.Width, rColumn.Height)
 
         ' The caller adds a 5 mm gap before the next question.
         m_CurY = rColumn.Bottom
@@ -1113,7 +1113,7 @@ Public Class repAufgabenheft
     End Sub
     Private Sub PrintPageFooterMultChoice(ByVal g As Graphics)
         Dim Footer As RectangleF
-        Dim RedPen As Pen
+        Dim Stift As Pen
         Dim a, b, c As Single
         Dim FontSection, FontLineItem As Font
         Dim r As RectangleF
@@ -1130,10 +1130,10 @@ Public Class repAufgabenheft
         Footer.Height = BerechneHoeheFusszeile_mm(g) - m_cBreiteLinieKasten_mm
 
         ' Einen Stift besorgen
-        RedPen = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
+        Stift = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
 
         ' Rahmen um die Fußzeile
-        g.DrawRectangle(RedPen, Footer.X, Footer.Y, Footer.Width, Footer.Height)
+        g.DrawRectangle(Stift, Footer.X, Footer.Y, Footer.Width, Footer.Height)
         ' a is the width of the left label column ("Auswertung", "am:"); the horizontal line
         ' starts after it.
         a = 16 + 16
@@ -1142,7 +1142,7 @@ Public Class repAufgabenheft
         ' below.
         c = Footer.Y + (Footer.Height / 2)
         ' einen waagerechten Strich durchziehen
-        g.DrawLine(RedPen, Footer.X + a, c, Footer.Right, c)
+        g.DrawLine(Stift, Footer.X + a, c, Footer.Right, c)
 
         ' Jetzt innerhalb des Bereichs oben "Auswertung" schreiben
         s = "Auswertung"
@@ -1200,7 +1200,7 @@ Public Class repAufgabenheft
         rSmiley.Height = (Footer.Height / 2) - (2 * Margin)
         rSmiley.Width = rSmiley.Height
 
-        g.DrawEllipse(RedPen, rSmiley)
+        g.DrawEllipse(Stift, rSmiley)
 
         s = "Nicht bestanden: "
         r.Offset(b + r.Width, 0)
@@ -1210,7 +1210,7 @@ Public Class repAufgabenheft
 
         ' Platz für den Smiley
         rSmiley.X = r.Right + Margin
-        g.DrawEllipse(RedPen, rSmiley)
+        g.DrawEllipse(Stift, rSmiley)
 
         ' Rechts daneben den Unterschriftenbereich
         s = "Unterschrift Prüfer: "
@@ -1246,7 +1246,7 @@ Public Class repAufgabenheft
         Dim cMargin_mm As Single = 1
 
         Dim WidthKopfbereichKarton_mm, HeaderHoehe_mm As Single
-        Dim RedPen As Pen
+        Dim Stift As Pen
         Dim rHeader, rText As RectangleF
         Dim s As String
         Dim szText As SizeF
@@ -1338,8 +1338,8 @@ Public Class repAufgabenheft
         '
         ' Die Koordinaten des Kopfbereichs stehen jetzt.
         '
-        RedPen = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
-        g.DrawRectangle(RedPen, rHeader.X, rHeader.Y, rHeader.Width, rHeader.Height)
+        Stift = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
+        g.DrawRectangle(Stift, rHeader.X, rHeader.Y, rHeader.Width, rHeader.Height)
 
         m_CurY = rHeader.Bottom
 
@@ -1485,7 +1485,7 @@ Public Class repAufgabenheft
     End Sub
     Private Sub PrintPageFooterLoesung(ByVal g As Graphics)
         Dim Footer As RectangleF
-        Dim RedPen As Pen
+        Dim Stift As Pen
         Dim c As Single
         Dim FontSection, FontLineItem As Font
         Dim r As RectangleF
@@ -1504,10 +1504,10 @@ Public Class repAufgabenheft
         c = Footer.Y + (Footer.Height / 2)
 
         ' Einen Stift besorgen
-        RedPen = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
+        Stift = New Pen(Color.Black, m_cBreiteLinieKasten_mm)
 
         ' Rahmen um die Fußzeile
-        g.DrawRectangle(RedPen, Footer.X, Footer.Y, Footer.Width, Footer.Height)
+        g.DrawRectangle(Stift, Footer.X, Footer.Y, Footer.Width, Footer.Height)
 
         ' Prüfung durch
         s = "Prüfung durch"
@@ -1525,7 +1525,7 @@ Public Class repAufgabenheft
         r.Y = c + Margin
         g.DrawString(s, FontLineItem, Brushes.Black, r)
         ' The vertical line after the label marks off the area for the stamp and signature.
-        g.DrawLine(RedPen, r.Right, Footer.Top, r.Right, Footer.Bottom)
+        g.DrawLine(Stift, r.Right, Footer.Top, r.Right, Footer.Bottom)
 
     End Sub
 
