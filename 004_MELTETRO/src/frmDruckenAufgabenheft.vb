@@ -32,4 +32,8 @@ Public Class frmDruckenAufgabenheft
     Private Sub btnDrucken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDrucken.Click
         PrintPreviewControl1.Document.Print()
     End Sub
+
+    Private Sub MenDateiSchlieszen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenDateiSchlieszen.Click
+        Me.Close()
+    End Sub
 End Class

@@ -27,7 +27,17 @@ Public Class AufgabenheftTests
         Assert.Empty(MitDialogen(Sub() frm2.btnAufgabenheftLaden.PerformClick()))
         Assert.Equal(strAuswahl, frm2.edtAufgabenheft.AuswahlFragen.GetSerialised)
         Assert.Equal({"Köln #2", "14.12.2026", "Erika Muster"}, {frm2.txtOrt.Text, frm2.txtDatum.Text, frm2.txtPruefer.Text})
-        Assert.Single(MitDialogen(Sub() frm2.btnVorschau.PerformClick()))
+        ' Datei > Schließen closes the preview.
+        Dim bPerMenue As Boolean = False
+        Assert.Single(MitDialogen(Sub() frm2.btnVorschau.PerformClick(),
+                                  Sub(dlg)
+                                      Dim bGeschlossen As Boolean = False
+                                      AddHandler dlg.FormClosing, Sub() bGeschlossen = True
+                                      CType(dlg, frmDruckenAufgabenheft).MenDateiSchlieszen.PerformClick()
+                                      bPerMenue = bGeschlossen
+                                      If Not bGeschlossen Then dlg.Close()
+                                  End Sub))
+        Assert.True(bPerMenue)
 
         For Each strNr As String In {"2", "abc"}
             frm2.txtHeftNr.Text = strNr
